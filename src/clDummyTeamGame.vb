@@ -1,0 +1,80 @@
+Imports System.Xml
+
+''' <summary>
+''' Team bye game, with the same manual-score rule as clDummyGame.
+''' </summary>
+Public Class clDummyTeamGame
+    Inherits clTeamGame
+
+    Private _round As clRoundGameContainer
+    Private _scorePlayer1Changed As Boolean = False
+
+    Public Sub New(ByVal player1 As clTeam, ByVal player2 As clDummyTeam, ByVal settings As clTournamentSettingsContainer)
+        MyBase.New(player1, player2, settings)
+    End Sub
+
+    Public Overrides Property scorePlayer1 As Double
+        Get
+            Return MyBase.scorePlayer1
+        End Get
+        Set(value As Double)
+            ' Any outside write marks the score as manual, so calcScore leaves it.
+            _scorePlayer1Changed = True
+            MyBase.scorePlayer1 = value
+        End Set
+    End Property
+
+    Public Overrides Property scoreChanged As Boolean
+        Get
+            Return False
+        End Get
+        Protected Set(value As Boolean)
+            MyBase.scoreChanged = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Assignments are ignored; the base list is kept.
+    ''' </summary>
+    Public Overrides Property gameList As List(Of clGame)
+        Get
+            Return MyBase.gameList
+        End Get
+        Set(value As List(Of clGame))
+
+        End Set
+    End Property
+
+    Public Property roundGameContainer As clRoundGameContainer
+        Get
+            Return _round
+        End Get
+        Set(value As clRoundGameContainer)
+            _round = value
+        End Set
+    End Property
+
+    Public Overrides Sub calcScore()
+        scorePlayer2 = 0
+        If Not _scorePlayer1Changed Then
+            If settings.dummyGameScoring = tournamentFunction.dummyGameScoring.zero Then MyBase.scorePlayer1 = 0
+            ' ten scales with team size, e.g. team size 3 gives 30. The average branch's fallback
+            ' of 10 is not scaled.
+            If settings.dummyGameScoring = tournamentFunction.dummyGameScoring.ten Then MyBase.scorePlayer1 = 10 * settings.teamSize
+            If settings.dummyGameScoring = tournamentFunction.dummyGameScoring.average Then
+                If _round IsNot Nothing Then
+                    MyBase.scorePlayer1 = _round.averageScore
+                Else
+                    MyBase.scorePlayer1 = 10
+                End If
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Writes nothing, so neither scores nor the manual flag of a team bye game are saved.
+    ''' </summary>
+    Public Overrides Sub write2Xml(xmlWr As Xml.XmlTextWriter)
+
+    End Sub
+End Class
