@@ -313,17 +313,17 @@ Partial Public Class MainForm
             result_list.Sort(c)
             platz = 1 : points = 0 : avgAT = 0
             For Each player In result_list
-                result = player.score(round, True)
+                result = player.getTotalScore(round, True)
                 rowAct = dgvShowResults.Rows.Add()
 
                 dgvShowResults.Rows(rowAct).Cells(1).Value = player.compName
                 dgvShowResults.Rows(rowAct).Cells(2).Value = player.army
-                dgvShowResults.Rows(rowAct).Cells(3).Value = Format(player.score(round, True), _actTournament.settings.resultFormat)
+                dgvShowResults.Rows(rowAct).Cells(3).Value = Format(player.getTotalScore(round, True), _actTournament.settings.resultFormat)
                 ' Equal scores share a place: scores 10, 10, 8 give places 1, 1, 3. Since the
                 ' comparison starts at 0, a leading score of 0 keeps place 1.
-                If player.score(round, True) <> avgAT Then
+                If player.getTotalScore(round, True) <> avgAT Then
                     platz = rowAct + 1
-                    avgAT = player.score(round, True)
+                    avgAT = player.getTotalScore(round, True)
                 End If
                 dgvShowResults.Rows(rowAct).Cells(0).Value = CStr(platz)
             Next
@@ -618,7 +618,7 @@ Partial Public Class MainForm
                             If playerInSameBracket.pool = playerAct.pool Then
                                 'wenn ein neues Spiel möglich ist, müssen für die Prüfung die Spieler aus der BR rausgenommen werden
                                 playerInSameBracket = Nothing
-                            ElseIf playerInSameBracket.AT(False) + maxAltDistance < playerToPair.AT(False) Then
+                            ElseIf playerInSameBracket.getTotalScore(False) + maxAltDistance < playerToPair.getTotalScore(False) Then
                                 playerInSameBracket = Nothing
                             End If
                             i_playerList += 1

@@ -816,9 +816,9 @@ Partial Public Class MainForm
             ' 10, 8 give ranks 1, 1, 3. lastScore starts at -1, so the first player always opens
             ' rank 1.
             For Each curPlayer In tmpList
-                If curPlayer.getParam(Me._actTournament.roundlist.roundCount, True) <> lastScore Then
+                If curPlayer.getTotalScore(Me._actTournament.roundlist.roundCount, True) <> lastScore Then
                     nRank = nTmpRank
-                    lastScore = curPlayer.getParam(Me._actTournament.roundlist.roundCount, True)
+                    lastScore = curPlayer.getTotalScore(Me._actTournament.roundlist.roundCount, True)
                 End If
 
                 csvFile.Write(nRank & sep)
@@ -856,7 +856,7 @@ Partial Public Class MainForm
                 Next
 
                 ' write total score
-                csvFile.WriteLine(Replace(Format(curPlayer.getParam(True), Me._actTournament.settings.resultFormat), ",", "."))
+                csvFile.WriteLine(Replace(Format(curPlayer.getTotalScore(True), Me._actTournament.settings.resultFormat), ",", "."))
                 nTmpRank += 1
             Next
 

@@ -831,13 +831,13 @@ Public Class clPrintHandler
             actPlayer = _playerList(0)
 
             'Die Position der Spieler wird nur erhöht, wenn die Punkte sich unterscheiden!
-            If Not actPlayer.score(_round) = _lastPoints Then
+            If Not actPlayer.getTotalScore(_round, True) = _lastPoints Then
                 ' The shown place changes only when the score differs from the row before, while
                 ' _playerPosition counts every row. Scores 10, 8, 8, 5 give places 1, 2, 2, 4. The
                 ' fields keep their values between pages, so a tie across a page break keeps its
                 ' shared place.
                 _playerShownPosition = _playerPosition
-                _lastPoints = actPlayer.score(_round)
+                _lastPoints = actPlayer.getTotalScore(_round, True)
             End If
 
             ' The place is right-aligned against the kept width, so places of one and two digits
@@ -848,8 +848,8 @@ Public Class clPrintHandler
 
             ev.Graphics.DrawString(actPlayer.compName, printFontNormal, Brushes.Black, xPosPlayer, yPosStart, New StringFormat())
 
-            StringWidth = ev.Graphics.MeasureString(Format(actPlayer.score(_round, True), _settings.resultFormat), printFontNormal).Width
-            ev.Graphics.DrawString(Format(actPlayer.score(_round, True), _settings.resultFormat), printFontNormal, Brushes.Black, xPosEnd - StringWidth, yPosStart, New StringFormat())
+            StringWidth = ev.Graphics.MeasureString(Format(actPlayer.getTotalScore(_round, True), _settings.resultFormat), printFontNormal).Width
+            ev.Graphics.DrawString(Format(actPlayer.getTotalScore(_round, True), _settings.resultFormat), printFontNormal, Brushes.Black, xPosEnd - StringWidth, yPosStart, New StringFormat())
 
 
             yPosStart = yPosStart + printFontNormal.Height * 2
