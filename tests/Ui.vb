@@ -1,0 +1,146 @@
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Drives the program as a user does: the main window is made as My.Application makes it, in a
+''' fresh folder that holds the shipped data files, and modal dialogs are answered by a timer.
+''' </summary>
+Module Ui
+    Public Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+
+    ''' <summary>Makes a new working folder with the shipped data files and, if a language is
+    ''' given, the settings of an earlier start in that language.</summary>
+    Function NewFolder(Optional language As String = "Deutsch") As String
+        Dim dir = Path.Combine(Path.GetTempPath(), "tv-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        For Each f In {"translation.fml", "armylist.fml"}
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, f), Path.Combine(dir, f))
+        Next
+        If language <> "" Then
+            File.WriteAllText(Path.Combine(dir, "appSettings.fml"), "<OBREREX-Einstellungen><Sprache>" & language & "</Sprache></OBREREX-Einstellungen>")
+        End If
+        Return dir
+    End Function
+
+    ''' <summary>Shows the main window in the folder, as OnCreateMainForm makes it.</summary>
+    Function StartIn(dir As String) As MainForm
+        Environment.CurrentDirectory = dir
+        Dim form = Turnierverwaltung_OBREREX.My.MyProject.Forms.MainForm
+        form.Show()
+        Application.DoEvents()
+        Return form
+    End Function
+
+    Function Start(Optional language As String = "Deutsch") As MainForm
+        Return StartIn(NewFolder(language))
+    End Function
+
+    ''' <summary>Closes the window as a user does, answering any question with OK.</summary>
+    Sub Quit(form As MainForm)
+        Using New Dialogs().Answer(Of DialogSaveQuestion)(Sub(d) d.OK_Button.PerformClick())
+            form.Close()
+        End Using
+        form.Dispose()
+    End Sub
+
+    Function Field(obj As Object, name As String) As Object
+        Dim t = obj.GetType()
+        While t IsNot Nothing
+            Dim f = t.GetField(name, Flags Or BindingFlags.DeclaredOnly)
+            If f IsNot Nothing Then Return f.GetValue(obj)
+            t = t.BaseType
+        End While
+        Throw New MissingFieldException(obj.GetType().Name, name)
+    End Function
+
+    Function Tournament(form As MainForm) As clTournament
+        Return CType(Field(form, "_actTournament"), clTournament)
+    End Function
+
+    ''' <summary>Datei → Neu, the dialog filled in by setup and confirmed.</summary>
+    Function NewTournament(form As MainForm, name As String, Optional setup As Action(Of DialogNewTournament) = Nothing) As clTournament
+        Using New Dialogs().Answer(Of DialogNewTournament)(
+            Sub(d)
+                d.txtTurnierName.Text = name
+                If setup IsNot Nothing Then setup(d)
+                d.OK_Button.PerformClick()
+            End Sub)
+            form.NeuesTurnierToolStripMenuItem.PerformClick()
+        End Using
+        Return Tournament(form)
+    End Function
+
+    ''' <summary>Types players into the player grid, cell by cell, as a user does.</summary>
+    Sub TypePlayers(form As MainForm, ParamArray rows()() As Object)
+        Dim grid = form.dgvSpielerListe
+        For Each values In rows
+            Dim r = grid.NewRowIndex
+            For c = 0 To values.Length - 1
+                If values(c) IsNot Nothing Then grid.Rows(r).Cells(c).Value = values(c)
+            Next
+        Next
+    End Sub
+
+    ''' <summary>Answers a file dialog of the program with a path.</summary>
+    Sub AnswerFile(dialog As Form, fileName As String)
+        Dim owner = Field(dialog, "owner")
+        CType(Field(owner, "fileNameComboBox"), ComboBox).Text = fileName
+        CType(Field(owner, "openSaveButton"), Button).PerformClick()
+    End Sub
+End Module
+
+''' <summary>
+''' While it lives, a timer answers the dialogs that the program opens modally: each handler the
+''' first dialog of its type, in order; message boxes are closed and their texts kept.
+''' </summary>
+Class Dialogs
+    Implements IDisposable
+
+    Public ReadOnly Messages As New List(Of String)
+    Private ReadOnly _handlers As New List(Of Func(Of Form, Boolean))
+    Private WithEvents _timer As New Timer With {.Interval = 20}
+
+    Sub New()
+        _timer.Start()
+    End Sub
+
+    Function Answer(Of T As Form)(handler As Action(Of T)) As Dialogs
+        _handlers.Add(Function(f)
+                          If Not TypeOf f Is T Then Return False
+                          handler(CType(f, T))
+                          Return True
+                      End Function)
+        Return Me
+    End Function
+
+    ''' <summary>Answers the next dialog of the common kind (file or print dialog).</summary>
+    Function AnswerCommon(handler As Action(Of Form)) As Dialogs
+        _handlers.Add(Function(f)
+                          If f.GetType().Name <> "DialogForm" Then Return False
+                          handler(f)
+                          Return True
+                      End Function)
+        Return Me
+    End Function
+
+    Private Sub Tick(sender As Object, e As EventArgs) Handles _timer.Tick
+        For Each f In Application.OpenForms.Cast(Of Form)().ToList()
+            If Not f.Visible OrElse Not f.Modal Then Continue For
+            If f.GetType().Name = "MessageBoxForm" Then
+                Messages.Add(CStr(Field(f, "msgbox_text")))
+                f.Close()
+                Return
+            End If
+            If _handlers.Count > 0 AndAlso _handlers(0)(f) Then
+                _handlers.RemoveAt(0)
+                Return
+            End If
+        Next
+    End Sub
+
+    Sub Dispose() Implements IDisposable.Dispose
+        _timer.Stop()
+        _timer.Dispose()
+    End Sub
+End Class
