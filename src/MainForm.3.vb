@@ -611,6 +611,7 @@ Partial Public Class MainForm
 
             ' A year that is not numeric, or an empty BC cell, resets the year to 0 and the BC
             ' flag to False.
+            _loading = True
             Try
 
                 armyYear = dgvSpielerListe.Rows(e.RowIndex).Cells(3).Value.ToString
@@ -644,6 +645,7 @@ Partial Public Class MainForm
 
             ' Column 5 shows the epoch derived from the player and is never read back.
             dgvSpielerListe.Rows(e.RowIndex).Cells(5).Value = player.epoche
+            _loading = False
             ' Games show player data, so they are told about the change, and dummy games in the
             ' grid are redrawn.
             _actTournament.roundlist.announceChangeToGames()
@@ -757,6 +759,24 @@ Partial Public Class MainForm
 
         e.Effect = Windows.Forms.DragDropEffects.Copy
 
+    End Sub
+
+    ''' <summary>
+    ''' Mono's DataGridView removes the selected rows on Delete without raising UserDeletingRow, so
+    ''' there the grids' UserDeletingRow handlers run from KeyDown, before the rows go; a row whose
+    ''' deletion they cancel is deselected and stays.
+    ''' </summary>
+    Private Sub dgv_KeyDown(sender As Object, e As KeyEventArgs) Handles dgvSpielerListe.KeyDown, dgvShowRound.KeyDown, dgvTeams.KeyDown
+        Dim grid As DataGridView = CType(sender, DataGridView)
+        If e.KeyCode <> Keys.Delete Or Not grid.AllowUserToDeleteRows Or Type.GetType("Mono.Runtime") Is Nothing Then Exit Sub
+        For Each row As DataGridViewRow In grid.SelectedRows.Cast(Of DataGridViewRow).ToList()
+            If row.IsNewRow Then Continue For
+            Dim args As New DataGridViewRowCancelEventArgs(row)
+            If grid Is dgvSpielerListe Then dgvSpielerListe_UserDeletingRow(grid, args)
+            If grid Is dgvShowRound Then dgvShowRound_UserDeletingRow(grid, args)
+            If grid Is dgvTeams Then dgvTeams_UserDeletingRow(grid, args)
+            If args.Cancel Then row.Selected = False
+        Next
     End Sub
 
     Private Sub dgvSpielerListe_UserDeletingRow(sender As Object, e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles dgvSpielerListe.UserDeletingRow

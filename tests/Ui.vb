@@ -24,9 +24,13 @@ Module Ui
     End Function
 
     ''' <summary>Shows the main window in the folder, as OnCreateMainForm makes it.</summary>
+    Private _last As MainForm
+
     Function StartIn(dir As String) As MainForm
+        If _last IsNot Nothing AndAlso Not _last.IsDisposed Then Quit(_last)
         Environment.CurrentDirectory = dir
         Dim form = Turnierverwaltung_OBREREX.My.MyProject.Forms.MainForm
+        _last = form
         form.Show()
         Application.DoEvents()
         Return form
@@ -71,15 +75,36 @@ Module Ui
         Return Tournament(form)
     End Function
 
-    ''' <summary>Types players into the player grid, cell by cell, as a user does.</summary>
+    ''' <summary>Types players into the last, empty row of the player grid, cell by cell as a
+    ''' user does; Nothing leaves a cell out.</summary>
     Sub TypePlayers(form As MainForm, ParamArray rows()() As Object)
         Dim grid = form.dgvSpielerListe
         For Each values In rows
             Dim r = grid.NewRowIndex
             For c = 0 To values.Length - 1
-                If values(c) IsNot Nothing Then grid.Rows(r).Cells(c).Value = values(c)
+                If values(c) IsNot Nothing Then TypeCell(grid, r, c, values(c))
             Next
         Next
+    End Sub
+
+    Sub TypeCell(grid As DataGridView, row As Integer, column As Integer, value As Object)
+        grid.CurrentCell = grid.Rows(row).Cells(column)
+        If TypeOf value Is String Then
+            grid.BeginEdit(True)
+            grid.EditingControl.Text = CStr(value)
+            grid.EndEdit()
+        Else
+            grid.Rows(row).Cells(column).Value = value
+        End If
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Deletes a row as a user does: selects it and presses Delete.</summary>
+    Sub DeleteRow(grid As DataGridView, row As Integer)
+        grid.ClearSelection()
+        grid.Rows(row).Selected = True
+        GetType(DataGridView).GetMethod("OnKeyDown", Flags).Invoke(grid, {New KeyEventArgs(Keys.Delete)})
+        Application.DoEvents()
     End Sub
 
     ''' <summary>Answers a file dialog of the program with a path.</summary>
