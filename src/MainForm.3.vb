@@ -695,7 +695,6 @@ Partial Public Class MainForm
         ' -----------------------------------------------------------------------------------------------------------------------------------------
 
         ' Variables needed to get the relative location and to find out in which row the armylist was dropped.
-        Dim target As Control
         Dim armylist As New clArmyList(Nothing)
         Dim row As Integer = 0
         Dim actBottom As Integer = dgvSpielerListe.GetRowDisplayRectangle(row, True).Location.Y
@@ -706,15 +705,9 @@ Partial Public Class MainForm
         ' These variables are needed to calcutate the relative Location of dgvSpielerList and to keep track of actual Locations and Heights.
         ' --------------------------------------------------------------------------------------------------------------------------------------------------
         Dim yPos As Integer
-        ' e.Y is in screen coordinates. Adding the form position, the header height, the margin
-        ' and every parent offset up to the form turns it into a position relative to the first
-        ' data row.
-        yPos = Me.Location.Y + dgvSpielerListe.ColumnHeadersHeight + dgvSpielerListe.Margin.Top
-        target = dgvSpielerListe
-        While target IsNot Me
-            yPos += target.Location.Y
-            target = target.Parent
-        End While
+        ' e.Y is in screen coordinates. Less the grid's top on the screen it is a position in the
+        ' grid, as GetRowDisplayRectangle gives the rows (header included).
+        yPos = dgvSpielerListe.PointToScreen(Point.Empty).Y
         ' --------------------------------------------------------------------------------------------------------------------------------------------------
 
         Dim obj = e.Data.GetData(elmClass)

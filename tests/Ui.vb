@@ -149,16 +149,29 @@ Class Dialogs
         Return Me
     End Function
 
+    Private _waiting As Integer
+
     Private Sub Tick(sender As Object, e As EventArgs) Handles _timer.Tick
         For Each f In Application.OpenForms.Cast(Of Form)().ToList()
             If Not f.Visible OrElse Not f.Modal Then Continue For
+            _waiting += 1
+            ' a dialog that nothing answers within three seconds is closed, so the test fails
+            ' instead of waiting for ever
+            If _waiting > 150 Then
+                Messages.Add("unanswered: " & f.GetType().Name)
+                f.Close()
+                _waiting = 0
+                Return
+            End If
             If f.GetType().Name = "MessageBoxForm" Then
                 Messages.Add(CStr(Field(f, "msgbox_text")))
                 f.Close()
+                _waiting = 0
                 Return
             End If
             If _handlers.Count > 0 AndAlso _handlers(0)(f) Then
                 _handlers.RemoveAt(0)
+                _waiting = 0
                 Return
             End If
         Next
