@@ -123,57 +123,56 @@ Class Dialogs
     Implements IDisposable
 
     Public ReadOnly Messages As New List(Of String)
-    Private ReadOnly _handlers As New List(Of Func(Of Form, Boolean))
+    Private ReadOnly _handlers As New List(Of Tuple(Of Func(Of Form, Boolean), Action(Of Form)))
     Private WithEvents _timer As New Timer With {.Interval = 20}
+    Private _waiting As Integer
 
     Sub New()
         _timer.Start()
     End Sub
 
     Function Answer(Of T As Form)(handler As Action(Of T)) As Dialogs
-        _handlers.Add(Function(f)
-                          If Not TypeOf f Is T Then Return False
-                          handler(CType(f, T))
-                          Return True
-                      End Function)
+        _handlers.Add(Tuple.Create(Of Func(Of Form, Boolean), Action(Of Form))(Function(f) TypeOf f Is T, Sub(f) handler(CType(f, T))))
         Return Me
     End Function
 
     ''' <summary>Answers the next dialog of the common kind (file or print dialog).</summary>
     Function AnswerCommon(handler As Action(Of Form)) As Dialogs
-        _handlers.Add(Function(f)
-                          If f.GetType().Name <> "DialogForm" Then Return False
-                          handler(f)
-                          Return True
-                      End Function)
+        _handlers.Add(Tuple.Create(Of Func(Of Form, Boolean), Action(Of Form))(Function(f) f.GetType().Name = "DialogForm", handler))
         Return Me
     End Function
-
-    Private _waiting As Integer
 
     Private Sub Tick(sender As Object, e As EventArgs) Handles _timer.Tick
         For Each f In Application.OpenForms.Cast(Of Form)().ToList()
             If Not f.Visible OrElse Not f.Modal Then Continue For
             _waiting += 1
-            ' a dialog that nothing answers within three seconds is closed, so the test fails
-            ' instead of waiting for ever
-            If _waiting > 150 Then
-                Messages.Add("unanswered: " & f.GetType().Name)
-                f.Close()
-                _waiting = 0
-                Return
-            End If
             If f.GetType().Name = "MessageBoxForm" Then
                 Messages.Add(CStr(Field(f, "msgbox_text")))
                 f.Close()
-                _waiting = 0
-                Return
-            End If
-            If _handlers.Count > 0 AndAlso _handlers(0)(f) Then
+            ElseIf _handlers.Count > 0 AndAlso _handlers(0).Item1(f) Then
+                Dim handler = _handlers(0).Item2
                 _handlers.RemoveAt(0)
-                _waiting = 0
-                Return
+                ' run from the dialog's message loop, so that a dialog the answer opens is
+                ' answered too
+                f.BeginInvoke(New Action(
+                    Sub()
+                        Try
+                            handler(f)
+                        Catch ex As Exception
+                            Messages.Add("failed: " & ex.Message)
+                            f.Close()
+                        End Try
+                    End Sub))
+            ElseIf _waiting > 150 Then
+                ' a dialog that nothing answers within three seconds is closed, so the test fails
+                ' instead of waiting for ever
+                Messages.Add("unanswered: " & f.GetType().Name)
+                f.Close()
+            Else
+                Continue For
             End If
+            _waiting = 0
+            Return
         Next
     End Sub
 
@@ -182,3 +181,21 @@ Class Dialogs
         _timer.Dispose()
     End Sub
 End Class
+
+Module FileUi
+    ''' <summary>Runs a menu item whose file dialog is answered with the path.</summary>
+    Function WithFile(item As ToolStripMenuItem, fileName As String) As List(Of String)
+        Using box = New Dialogs().AnswerCommon(Sub(d) AnswerFile(d, fileName))
+            item.PerformClick()
+            Return box.Messages
+        End Using
+    End Function
+
+    Function SaveAs(form As MainForm, fileName As String) As List(Of String)
+        Return WithFile(form.SpeichernUnterToolStripMenuItem, fileName)
+    End Function
+
+    Function Load(form As MainForm, fileName As String) As List(Of String)
+        Return WithFile(form.TurnierLadenToolStripMenuItem, fileName)
+    End Function
+End Module
