@@ -499,6 +499,9 @@ Partial Public Class MainForm
                 team.id = getNextID()
 
                 ' und Leerzeilen einfügen
+                ' Mono commits the typed row only after this handler returns, so the slot rows
+                ' are inserted once the edit is done.
+                BeginInvoke(New MethodInvoker(Sub()
                 _loading = True
                 For i = 1 To _actTournament.settings.teamSize
                     rowNumber = e.RowIndex + i
@@ -508,6 +511,7 @@ Partial Public Class MainForm
                     dgvTeams.Rows(rowNumber).Cells(0).Style.BackColor = Color.LightGray
                 Next
                 _loading = False
+                                              End Sub))
             End If
             Try
                 team.name = dgvTeams.Rows(e.RowIndex).Cells(0).Value.ToString
@@ -552,7 +556,6 @@ Partial Public Class MainForm
         Dim actRow, ypos, rowHeight, maxYPos, xpos As Integer
         Dim team As clTeam
         Dim posInTeam As Integer
-        Dim actControl As Control
         Dim playerType As Type
         Dim [dO] As Object
         Dim draggedPlayer As clPlayer
@@ -569,19 +572,13 @@ Partial Public Class MainForm
         ' The temporary clPlayer only provides the type used to read the drag data.
         playerType = draggedPlayer.GetType
 
-        ' Despite its name, xpos is a vertical offset made of the form top, header height, margin
-        ' and the Y position of every container up to the form. Subtracting it from e.Y, which is
-        ' in screen coordinates, gives the position inside the grid.
-        xpos = Location.Y + dgvTeams.ColumnHeadersHeight + dgvTeams.Margin.Top
+        ' Despite its name, xpos is a vertical offset: the grid's top on the screen. Subtracting
+        ' it from e.Y, which is in screen coordinates, gives the position inside the grid, as
+        ' GetRowDisplayRectangle gives the rows (header included).
+        xpos = dgvTeams.PointToScreen(Point.Empty).Y
 
-        actControl = dgvTeams
         team = Nothing
         posInTeam = 0
-
-        While Not actControl Is Me
-            xpos = xpos + actControl.Location.Y
-            actControl = actControl.Parent
-        End While
 
         [dO] = e.Data.GetData(playerType)
 

@@ -78,3 +78,126 @@ Public Class TournamentTests
         Quit(form)
     End Sub
 End Class
+
+Public Class SaveLoadTests
+    ''' <summary>A tournament as a user builds it: five players, a pool, the British system and
+    ''' a Swiss round with its dummy game and entered attrition.</summary>
+    Friend Shared Function BuildTournament(form As MainForm) As clTournament
+        Dim t = NewTournament(form, "Frühling")
+        TypePlayers(form,
+            {"Meier", "Hans", "Carthaginian", "200", True, Nothing, "10"},
+            {"Schulz", "Eva", "Norman", "1066", Nothing, Nothing, "8", "1"},
+            {"Weber", "Udo", "Swiss", Nothing, Nothing, Nothing, "12"},
+            {"Koch", "Ina", "Gallic", Nothing, Nothing, Nothing, "9"},
+            {"Wolf", "Tom", Nothing, Nothing, Nothing, Nothing, "10"})
+        form.tabConMain.SelectedTab = form.TabPagePools
+        form.btnCreateNewPool.PerformClick()
+        form.txtPoolName.Text = "Nord"
+        form.dgvSpielerOhnePool.ClearSelection()
+        form.dgvSpielerOhnePool.Rows(0).Selected = True
+        form.dgvSpielerOhnePool.Rows(1).Selected = True
+        form.btnAddToPool.PerformClick()
+        form.cBxBritishSystem.Checked = True
+        form.nudMaxAltDistance.Value = 3
+        form.tabConMain.SelectedTab = form.TabPageRundenVerwaltung
+        form.NeuSchweizerSystemToolStripMenuItem.PerformClick()
+        TypeCell(form.dgvShowRound, 0, 4, "4")
+        TypeCell(form.dgvShowRound, 0, 5, "8")
+        TypeCell(form.dgvShowRound, 1, 4, "2")
+        Return t
+    End Function
+
+    <Fact>
+    Sub SavedTournamentComesBackEqual()
+        Dim form = Start()
+        Dim dir = Environment.CurrentDirectory
+        BuildTournament(form)
+        Dim first = Path.Combine(dir, "first.xml"), second = Path.Combine(dir, "second.xml")
+        Assert.Empty(SaveAs(form, first))
+        Assert.False(Tournament(form).dirty)
+        Assert.Empty(Load(form, first))
+        Dim loaded = Tournament(form)
+        Assert.Equal(first, loaded.fileName)
+        Assert.Equal(5, loaded.playerlist.Count)
+        Assert.Equal(3, loaded.poolManager.maxAltDistance)
+        Assert.Equal(2, form.TurnierToolStripMenuItem.DropDownItems.Count)
+        Assert.Empty(SaveAs(form, second))
+        Assert.Equal(File.ReadAllText(first), File.ReadAllText(second))
+        Quit(form)
+    End Sub
+End Class
+
+Public Class MoreSaveLoadTests
+    <Fact>
+    Sub SavedTeamEventComesBackEqual()
+        Dim form = Start()
+        Dim dir = Environment.CurrentDirectory
+        Dim t = BuildTeamEvent(form)
+        Assert.Equal({"Koch, Ina (1)", "Meier, Hans (2)"}, CType(t.teamList(0), clTeam).playerList.Cast(Of clPlayer).Select(Function(p) p.ToString()))
+        Dim first = Path.Combine(dir, "first.xml"), second = Path.Combine(dir, "second.xml")
+        Assert.Empty(SaveAs(form, first))
+        Assert.Empty(Load(form, first))
+        Dim loaded = Tournament(form)
+        Assert.Equal(2, loaded.teamList.Count)
+        Assert.Equal("Vormittag", loaded.settings.periodNames(0))
+        Assert.Empty(SaveAs(form, second))
+        Assert.Equal(File.ReadAllText(first), File.ReadAllText(second))
+        Quit(form)
+    End Sub
+
+    <Fact>
+    Sub VersionZeroFileLoadsAndAFileThatIsNoTournamentChangesNothing()
+        Dim form = Start()
+        Dim dir = Environment.CurrentDirectory
+        SaveLoadTests.BuildTournament(form)
+        TypeCell(form.dgvSpielerListe, 0, 7, "1.5")
+        Dim saved = Path.Combine(dir, "saved.xml")
+        SaveAs(form, saved)
+        Dim old = File.ReadAllText(saved).Replace(" Version=""2""", "").Replace("true", "Wahr").Replace("false", "Falsch").Replace("1.5", "1,5")
+        File.WriteAllText(Path.Combine(dir, "old.xml"), old)
+        Assert.Empty(Load(form, Path.Combine(dir, "old.xml")))
+        Dim loaded = Tournament(form)
+        Dim meier = CType(loaded.playerlist(0), clPlayer)
+        Assert.Equal(1.5, meier.bonusMalus)
+        Assert.True(meier.armyBC)
+        Assert.True(loaded.settings.bgNumberFixed)
+        Assert.Equal(1, loaded.roundlist.roundCount)
+
+        File.WriteAllText(Path.Combine(dir, "other.xml"), "<Einkaufsliste><Brot/></Einkaufsliste>")
+        Load(form, Path.Combine(dir, "other.xml"))
+        Assert.Same(loaded, Tournament(form))
+        Assert.Equal(2, form.TurnierToolStripMenuItem.DropDownItems.Count)
+        Assert.Equal("Meier", form.dgvSpielerListe.Rows(0).Cells(0).Value)
+        Quit(form)
+    End Sub
+
+    <Fact>
+    Sub NextStartReopensTheOpenTournaments()
+        Dim form = Start()
+        Dim dir = Environment.CurrentDirectory
+        SaveLoadTests.BuildTournament(form)
+        Dim saved = Path.Combine(dir, "saved.xml")
+        SaveAs(form, saved)
+        NewTournament(form, "Ungespeichert")
+        Dim asked = 0
+        Using New Dialogs().Answer(Of DialogSaveQuestion)(Sub(d)
+                                                               asked += 1
+                                                               d.OK_Button.PerformClick()
+                                                           End Sub)
+            form.Close()
+        End Using
+        form.Dispose()
+        Assert.Equal(1, asked)
+        Dim settings = File.ReadAllText(Path.Combine(dir, "appSettings.fml"))
+        File.WriteAllText(Path.Combine(dir, "appSettings.fml"), settings.Replace("<Dateiliste>", "<Dateiliste><Datei>" & Path.Combine(dir, "gone.xml") & "</Datei>"))
+
+        Using box As New Dialogs()
+            form = StartIn(dir)
+            Assert.Empty(box.Messages)
+        End Using
+        Assert.Equal(saved, Tournament(form).fileName)
+        Assert.Equal(1, form.TurnierToolStripMenuItem.DropDownItems.Count)
+        Assert.Equal(5, form.dgvSpielerListe.Rows.Count - 1)
+        Quit(form)
+    End Sub
+End Class

@@ -199,3 +199,45 @@ Module FileUi
         Return WithFile(form.TurnierLadenToolStripMenuItem, fileName)
     End Function
 End Module
+
+Module TeamUi
+    ''' <summary>Types a team name into the last, empty row of the Teams grid.</summary>
+    Sub TypeTeam(form As MainForm, name As String)
+        TypeCell(form.dgvTeams, form.dgvTeams.NewRowIndex, 0, name)
+    End Sub
+
+    ''' <summary>Drags the free player in the given row onto the given row of the Teams grid:
+    ''' MouseDown records the dragged row, the drop lands at the middle of the target row.</summary>
+    Sub DropPlayer(form As MainForm, freeRow As Integer, teamsRow As Integer)
+        GetType(MainForm).GetField("_draggedPlayerIndex", Flags).SetValue(form, freeRow)
+        Dim grid = form.dgvTeams
+        Dim rect = grid.GetRowDisplayRectangle(teamsRow, True)
+        Dim screen = grid.PointToScreen(New Drawing.Point(rect.X + 5, rect.Y + rect.Height \ 2))
+        Dim data As New DataObject(form.dgvSpielerOhneTeam.Rows(freeRow).Tag)
+        Dim args As New DragEventArgs(data, 0, screen.X, screen.Y, DragDropEffects.Copy, DragDropEffects.Copy)
+        GetType(Control).GetMethod("OnDragDrop", Flags).Invoke(grid, {args})
+    End Sub
+
+    ''' <summary>A team event of two teams of two, a named period and a round of team games with
+    ''' one result entered.</summary>
+    Function BuildTeamEvent(form As MainForm) As clTournament
+        Dim t = NewTournament(form, "Mannschaft", Sub(d)
+                                                      d.cBxTeamEvent.Checked = True
+                                                      d.nudTeamSize.Value = 2
+                                                  End Sub)
+        TypePlayers(form, {"Meier", "Hans"}, {"Schulz", "Eva"}, {"Weber", "Udo"}, {"Koch", "Ina"})
+        form.tabConMain.SelectedTab = form.TabPageTeamVerwaltung
+        TypeTeam(form, "Rot")
+        TypeTeam(form, "Blau")
+        ' free players are listed alphabetically: Koch, Meier, Schulz, Weber
+        DropPlayer(form, 0, 1)
+        DropPlayer(form, 0, 2)
+        DropPlayer(form, 0, 4)
+        DropPlayer(form, 0, 5)
+        TypeCell(form.dgvPeriodNames, 0, 1, "Vormittag")
+        form.tabConMain.SelectedTab = form.TabPageRundenVerwaltung
+        form.NeuzufaelligToolStripMenuItem.PerformClick()
+        TypeCell(form.dgvShowRound, 1, 4, "3")
+        Return t
+    End Function
+End Module
