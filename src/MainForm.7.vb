@@ -77,7 +77,7 @@ Partial Public Class MainForm
                     _actTournament.poolManager.addPlayer(p)
                 Catch ex As Exception
                     _actTournament.playerlist.Remove(p)
-                    _actTournament.poolManager.addPlayer(p)
+                    _actTournament.poolManager.deletePlayer(p)
                     p = Nothing
                 End Try
             End While

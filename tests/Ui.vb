@@ -241,3 +241,21 @@ Module TeamUi
         Return t
     End Function
 End Module
+
+Module RoundUi
+    Function Item(box As ComboBox, name As String) As Object
+        Return box.Items.Cast(Of Object).First(Function(i) i.ToString().StartsWith(name))
+    End Function
+
+    ''' <summary>Picks the two entries in the boxes of an opened round and adds the game.</summary>
+    Sub AddGame(form As MainForm, first As String, second As String)
+        form.cmbAddPlayer1.SelectedItem = Item(form.cmbAddPlayer1, first)
+        form.cmbAddPlayer2.SelectedItem = Item(form.cmbAddPlayer2, second)
+        form.btnAddGame.PerformClick()
+    End Sub
+
+    ''' <summary>The row of the shown round whose first player starts with the name.</summary>
+    Function GameRow(form As MainForm, first As String) As Integer
+        Return form.dgvShowRound.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value).StartsWith(first)).Index
+    End Function
+End Module
