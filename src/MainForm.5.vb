@@ -174,9 +174,8 @@ Partial Public Class MainForm
         Dim notplayedList As ArrayList
         'creation of round:
 
-        round = _actTournament.roundlist.createNewRound
-        ' The list is taken for the freshly created round, so it holds every player who has no
-        ' game in that round.
+        round = _actTournament.roundlist.getRound(scrollBarSelectRound.Value)
+        ' The list holds every player who has no game in the shown round yet.
         notplayedList = createPlayerListNotPlayedInRound(round.roundNumber)
 
         If createRoundRandom(notplayedList, round, True) Then
@@ -512,6 +511,7 @@ Partial Public Class MainForm
                 'provide game visually
                 _loading = True
                 showGame(newGame)
+                aktRow = dgvShowRound.Rows.Count - 1
                 cmbAddPlayer1.SelectedIndex = -1
                 ' Player1 and, for a team, its members leave box 1. Player2 leaves both boxes
                 ' unless it is the dummy, which stays available as an opponent for further games.

@@ -697,7 +697,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub cBxSelectPeriod_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cBxSelectPeriod.SelectedIndexChanged
-        showResultRound(scrollBarSelectRound.Value)
+        showResultRound(ScrollBarSelectResultRound.Value)
     End Sub
 
 End Class
