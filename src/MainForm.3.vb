@@ -586,6 +586,9 @@ Partial Public Class MainForm
                 End If
                 dgvSpielerListe.Rows(e.RowIndex).Tag = player
                 player.id = getNextID()
+                ' Mono stores the first value of a new row only after this handler, so the row
+                ' is read once more when the edit is done.
+                BeginInvoke(New MethodInvoker(Sub() dgvSpielerListe_CellValueChanged(sender, e)))
             End If
 
             ' Each empty or invalid cell falls back to a default. Where that default is written

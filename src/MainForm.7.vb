@@ -500,7 +500,7 @@ Partial Public Class MainForm
 
                 ' und Leerzeilen einfügen
                 ' Mono commits the typed row only after this handler returns, so the slot rows
-                ' are inserted once the edit is done.
+                ' are inserted, and the name is read, once the edit is done.
                 BeginInvoke(New MethodInvoker(Sub()
                 _loading = True
                 For i = 1 To _actTournament.settings.teamSize
@@ -511,6 +511,7 @@ Partial Public Class MainForm
                     dgvTeams.Rows(rowNumber).Cells(0).Style.BackColor = Color.LightGray
                 Next
                 _loading = False
+                dgvTeams_CellValueChanged(sender, e)
                                               End Sub))
             End If
             Try

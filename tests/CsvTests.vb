@@ -38,20 +38,7 @@ Public Class CsvTests
     Sub ExportWritesStandingsWithSharedRanks()
         Dim form = Start()
         Dim dir = Environment.CurrentDirectory
-        NewTournament(form, "Export")
-        TypePlayers(form,
-            {"Meier", "Hans", "Carthaginian", Nothing, Nothing, Nothing, "10"},
-            {"Schulz", "Eva", "Norman", Nothing, Nothing, Nothing, "8", "1"},
-            {"Weber", "Udo", "Swiss"}, {"Koch", "Ina", "Gallic"}, {"Wolf", "Tom"})
-        form.tabConMain.SelectedTab = form.TabPageRundenVerwaltung
-        form.ManuellToolStripMenuItem.PerformClick()
-        AddGame(form, "Schulz", "Meier")
-        AddGame(form, "Koch", "Weber")
-        form.btnAllowEditRound.PerformClick()
-        TypeCell(form.dgvShowRound, GameRow(form, "Schulz"), 4, "4")
-        TypeCell(form.dgvShowRound, GameRow(form, "Schulz"), 5, "8")
-        TypeCell(form.dgvShowRound, GameRow(form, "Koch"), 6, "12")
-        TypeCell(form.dgvShowRound, GameRow(form, "Koch"), 7, "12")
+        ScoredRound(form)
         Dim csv = Path.Combine(dir, "results.csv")
         Assert.Empty(WithFile(form.ExportierenToolStripMenuItem, csv))
         Dim lines = File.ReadAllLines(csv)

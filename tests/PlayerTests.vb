@@ -6,11 +6,13 @@ Public Class PlayerTests
         TypePlayers(form,
             {"Meier", "Hans", "Carthaginian"},
             {"Schulz", Nothing, "Unbekannt", "Hundert"},
+            {"Nurname"},
             {Nothing, "Eva", Nothing, "216", True, Nothing, "12", "2,5"})
-        Assert.Equal(3, t.playerlist.Count)
+        Assert.Equal(4, t.playerlist.Count)
+        Assert.Equal("Nurname", CType(t.playerlist(2), clPlayer).name)
         Dim meier = CType(t.playerlist(0), clPlayer)
         Dim schulz = CType(t.playerlist(1), clPlayer)
-        Dim eva = CType(t.playerlist(2), clPlayer)
+        Dim eva = CType(t.playerlist(3), clPlayer)
         Assert.Equal({"Meier", "Hans", "Carthaginian", "0", "0", "0"},
                      {meier.name, meier.firstname, meier.army, CStr(meier.armyYear), CStr(meier.bg_number), CStr(meier.bonusMalus)})
         Assert.False(meier.armyBC)
@@ -24,7 +26,7 @@ Public Class PlayerTests
         ' a player without games can be deleted
         DeleteRow(form.dgvSpielerListe, 1)
         Assert.False(t.playerlist.Contains(schulz))
-        Assert.Equal(2, t.playerlist.Count)
+        Assert.Equal(3, t.playerlist.Count)
         Quit(form)
     End Sub
 End Class

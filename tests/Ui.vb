@@ -259,3 +259,25 @@ Module RoundUi
         Return form.dgvShowRound.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value).StartsWith(first)).Index
     End Function
 End Module
+
+Module ScoredUi
+    ''' <summary>A round paired by hand and scored: Schulz (bonus 1) beats Meier 13 : 7, Koch and
+    ''' Weber get 12 : 12 typed by hand, Wolf has the dummy game (zero points).</summary>
+    Function ScoredRound(form As MainForm, Optional setup As Action(Of DialogNewTournament) = Nothing) As clTournament
+        Dim t = NewTournament(form, "Wertung", setup)
+        TypePlayers(form,
+            {"Meier", "Hans", "Carthaginian", Nothing, Nothing, Nothing, "10"},
+            {"Schulz", "Eva", "Norman", Nothing, Nothing, Nothing, "8", "1"},
+            {"Weber", "Udo", "Swiss"}, {"Koch", "Ina", "Gallic"}, {"Wolf", "Tom"})
+        form.tabConMain.SelectedTab = form.TabPageRundenVerwaltung
+        form.ManuellToolStripMenuItem.PerformClick()
+        AddGame(form, "Schulz", "Meier")
+        AddGame(form, "Koch", "Weber")
+        form.btnAllowEditRound.PerformClick()
+        TypeCell(form.dgvShowRound, GameRow(form, "Schulz"), 4, "4")
+        TypeCell(form.dgvShowRound, GameRow(form, "Schulz"), 5, "8")
+        TypeCell(form.dgvShowRound, GameRow(form, "Koch"), 6, "12")
+        TypeCell(form.dgvShowRound, GameRow(form, "Koch"), 7, "12")
+        Return t
+    End Function
+End Module
