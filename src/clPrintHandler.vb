@@ -160,6 +160,10 @@ Public Class clPrintHandler
         yPosTop = ev.MarginBounds.Top
         yPosEnd = ev.MarginBounds.Bottom
 
+        ' libgdiplus under Mono prints text in points but shapes in hundredths of an inch. In
+        ' points scaled by 0.72 both land where the page's hundredths of an inch put them.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then ev.Graphics.PageUnit = GraphicsUnit.Point : ev.Graphics.ScaleTransform(0.72F, 0.72F)
+
         ' Each call counts one page, so every page handler calls this exactly once per page. Every
         ' print method resets _pageNum to 0 first.
         _pageNum += 1

@@ -281,3 +281,36 @@ Module ScoredUi
         Return t
     End Function
 End Module
+
+Module PrintUi
+    ''' <summary>The folder where the PDF printer (CUPS-PDF) puts the pages of this user.</summary>
+    ReadOnly PdfFolder As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+
+    Sub AcceptPrintDialog(d As Form)
+        CType(Field(Field(d, "owner"), "accept_button"), Button).PerformClick()
+    End Sub
+
+    ''' <summary>Clicks the print menu item, answers the print dialog with OK when it opens, and
+    ''' returns the text of the PDF that the printer writes ("" when nothing is printed).</summary>
+    Function Print(item As ToolStripMenuItem, Optional answer As Action(Of Form) = Nothing) As String
+        Directory.CreateDirectory(PdfFolder)
+        Dim before = Directory.GetFiles(PdfFolder).ToList()
+        Using box = New Dialogs().AnswerCommon(If(answer, AddressOf AcceptPrintDialog))
+            item.PerformClick()
+            Assert.Empty(box.Messages)
+        End Using
+        Dim watch = Diagnostics.Stopwatch.StartNew()
+        Do
+            Dim found = Directory.GetFiles(PdfFolder, "*.pdf").Except(before).ToList()
+            If found.Count > 0 Then
+                Threading.Thread.Sleep(500)
+                Dim text = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("pdftotext", "-layout """ & found(0) & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                Dim result = text.StandardOutput.ReadToEnd()
+                text.WaitForExit()
+                Return result
+            End If
+            Threading.Thread.Sleep(200)
+        Loop While watch.ElapsedMilliseconds < 8000
+        Return ""
+    End Function
+End Module
