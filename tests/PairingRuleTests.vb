@@ -60,12 +60,7 @@ Public Class PairingRuleTests
         TypeCell(form.dgvShowRound, GameRow(form, "Meier"), 7, "0")
         TypeCell(form.dgvShowRound, GameRow(form, "Schulz"), 6, "10")
         TypeCell(form.dgvShowRound, GameRow(form, "Schulz"), 7, "8")
-        form.tabConMain.SelectedTab = form.TabPagePools
-        form.btnCreateNewPool.PerformClick()
-        form.dgvSpielerOhnePool.ClearSelection()
-        form.dgvSpielerOhnePool.Rows(0).Selected = True
-        form.dgvSpielerOhnePool.Rows(1).Selected = True
-        form.btnAddToPool.PerformClick()
+        NewPool(form, "Nord", "Meier", "Schulz")
         form.cBxBritishSystem.Checked = True
         form.nudMaxAltDistance.Value = distance
         form.SchweizerSystemMitPoolToolStripMenuItem.PerformClick()

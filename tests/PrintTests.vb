@@ -49,12 +49,7 @@ Public Class PrintTests
         Assert.Equal({"Wertung - Tabelle Runde 1", "Platz Spieler Punkte", "1 Schulz, Eva 14.0"}, table.Take(3))
         Assert.Equal({"2 Koch, Ina 12.0", "2 Weber, Udo 12.0"}, table.Skip(3).Take(2).OrderBy(Function(l) l))
         Assert.Equal({"4 Meier, Hans 7.0", "5 Wolf, Tom 0.0", "1"}, table.Skip(5))
-        form.tabConMain.SelectedTab = form.TabPagePools
-        form.btnCreateNewPool.PerformClick()
-        form.txtPoolName.Text = "Nord"
-        form.dgvSpielerOhnePool.ClearSelection()
-        form.dgvSpielerOhnePool.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(0).Value.ToString().StartsWith("Meier")).Selected = True
-        form.btnAddToPool.PerformClick()
+        NewPool(form, "Nord", "Meier")
         Assert.Equal({"Wertung - Pools", "Pool 1: Nord", "Meier, Hans", "1"}, Lines(Print(form.AktuelleSeiteDruckenToolStripMenuItem)))
         Quit(form)
     End Sub

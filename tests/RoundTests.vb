@@ -9,12 +9,7 @@ Public Class RoundTests
             {"Weber", "Udo", "Early Republican Roman", "300", True, Nothing, "12"},
             {"Koch", "Ina", "Gallic", "100", True, Nothing, "9"},
             {"Wolf", "Tom", Nothing, Nothing, Nothing, Nothing, "10"})
-        form.tabConMain.SelectedTab = form.TabPagePools
-        form.btnCreateNewPool.PerformClick()
-        form.dgvSpielerOhnePool.ClearSelection()
-        form.dgvSpielerOhnePool.Rows(0).Selected = True
-        form.dgvSpielerOhnePool.Rows(1).Selected = True
-        form.btnAddToPool.PerformClick()
+        NewPool(form, "Nord", "Meier", "Schulz")
         form.tabConMain.SelectedTab = form.TabPageRundenVerwaltung
         Return t
     End Function

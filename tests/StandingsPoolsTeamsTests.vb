@@ -20,8 +20,8 @@ Public Class StandingsPoolsTeamsTests
         Dim form = Start()
         Dim t = RoundTests.FivePlayers(form)
         form.tabConMain.SelectedTab = form.TabPagePools
-        form.txtPoolName.Text = "Nord"
-        Assert.Equal("Nord", t.poolManager.getPoolNameByNumber(1))
+        form.txtPoolName.Text = "Süd"
+        Assert.Equal("Süd", t.poolManager.getPoolNameByNumber(1))
         Assert.Equal({"Meier, Hans", "Schulz, Eva"}, Shown(form.dgvSpielerImPool, 0).OrderBy(Function(n) n))
         form.dgvSpielerImPool.ClearSelection()
         form.dgvSpielerImPool.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(0).Value.ToString().StartsWith("Schulz")).Selected = True

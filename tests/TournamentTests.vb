@@ -90,13 +90,7 @@ Public Class SaveLoadTests
             {"Weber", "Udo", "Swiss", Nothing, Nothing, Nothing, "12"},
             {"Koch", "Ina", "Gallic", Nothing, Nothing, Nothing, "9"},
             {"Wolf", "Tom", Nothing, Nothing, Nothing, Nothing, "10"})
-        form.tabConMain.SelectedTab = form.TabPagePools
-        form.btnCreateNewPool.PerformClick()
-        form.txtPoolName.Text = "Nord"
-        form.dgvSpielerOhnePool.ClearSelection()
-        form.dgvSpielerOhnePool.Rows(0).Selected = True
-        form.dgvSpielerOhnePool.Rows(1).Selected = True
-        form.btnAddToPool.PerformClick()
+        NewPool(form, "Nord", "Meier", "Schulz")
         form.cBxBritishSystem.Checked = True
         form.nudMaxAltDistance.Value = 3
         form.tabConMain.SelectedTab = form.TabPageRundenVerwaltung

@@ -314,3 +314,18 @@ Module PrintUi
         Return ""
     End Function
 End Module
+
+Module PoolUi
+    ''' <summary>On the Pools tab: a new pool with the name, and the players whose names start
+    ''' with the given texts moved into it.</summary>
+    Sub NewPool(form As MainForm, name As String, ParamArray players() As String)
+        form.tabConMain.SelectedTab = form.TabPagePools
+        form.btnCreateNewPool.PerformClick()
+        form.txtPoolName.Text = name
+        form.dgvSpielerOhnePool.ClearSelection()
+        For Each row As DataGridViewRow In form.dgvSpielerOhnePool.Rows
+            If players.Any(Function(p) row.Cells(0).Value.ToString().StartsWith(p)) Then row.Selected = True
+        Next
+        form.btnAddToPool.PerformClick()
+    End Sub
+End Module
