@@ -512,7 +512,7 @@ Partial Public Class MainForm
                 Next
                 _loading = False
                 dgvTeams_CellValueChanged(sender, e)
-                                              End Sub))
+                End Sub))
             End If
             Try
                 team.name = dgvTeams.Rows(e.RowIndex).Cells(0).Value.ToString
