@@ -382,8 +382,6 @@ Partial Public Class MainForm
         playerList = createPlayerListNotPlayedInRound(roundact.roundNumber)
         If createRoundRandom(playerList, roundact, False) Then
             addRound()
-        Else
-            _actTournament.roundlist.deleteRound(roundact.roundNumber)
         End If
         allowEditRound(False, True)
     End Sub

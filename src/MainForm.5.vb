@@ -180,8 +180,6 @@ Partial Public Class MainForm
 
         If createRoundRandom(notplayedList, round, True) Then
             addRound()
-        Else
-            _actTournament.roundlist.deleteRound(round.roundNumber)
         End If
 
         allowEditRound(False, True)

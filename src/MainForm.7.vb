@@ -409,8 +409,6 @@ Partial Public Class MainForm
 
         If createRoundHistoric(actPool, round, False) Then
             addRound()
-        Else
-            _actTournament.roundlist.deleteRound(round.roundNumber)
         End If
         allowEditRound(False, True)
     End Sub
@@ -423,8 +421,6 @@ Partial Public Class MainForm
         actPool = createPlayerListNotPlayedInRound(round.roundNumber)
         If createRoundHistoric(actPool, round, True) Then
             addRound()
-        Else
-            _actTournament.roundlist.deleteRound(round.roundNumber)
         End If
         allowEditRound(False, True)
     End Sub

@@ -86,4 +86,33 @@ Public Class RoundTests
         Assert.Single(Games(t, 1).OfType(Of clDummyGame))
         Quit(form)
     End Sub
+
+    ''' <summary>Round 2 by hand pairs the players of two first-round games crosswise, so the two
+    ''' players left have met already.</summary>
+    <Theory>
+    <InlineData("FuellenZufaelligToolStripMenuItem")>
+    <InlineData("FuellenZufaelligMitPoolToolStripMenuItem")>
+    <InlineData("FuellenHistorischToolStripMenuItem")>
+    <InlineData("FuellenHistorischMitPoolToolStripMenuItem")>
+    Sub FillWithNoLegalPairingKeepsTheRoundAndItsGames(item As String)
+        Dim form = Start()
+        Dim t = NewTournament(form, "Sechs")
+        TypePlayers(form, {"Meier", "Hans"}, {"Schulz", "Eva"}, {"Weber", "Udo"}, {"Koch", "Ina"}, {"Wolf", "Tom"}, {"Roth", "Max"})
+        form.tabConMain.SelectedTab = form.TabPageRundenVerwaltung
+        form.NeuzufaelligToolStripMenuItem.PerformClick()
+        Dim first = Games(t, 1)
+        form.ManuellToolStripMenuItem.PerformClick()
+        AddGame(form, first(0).player1.name, first(1).player1.name)
+        AddGame(form, first(0).player2.name, first(1).player2.name)
+        Using box As New Dialogs()
+            Menu(form, item).PerformClick()
+            Assert.Equal({"Es kann keine neue Runde generiert werden."}, box.Messages)
+        End Using
+        Assert.Equal(2, t.roundlist.roundCount)
+        Assert.Equal(2, Games(t, 2).Where(Function(g) Not TypeOf g Is clDummyGame).Count())
+        form.ScrollBarSelectResultRound.Value = 2
+        form.tabConMain.SelectedTab = form.TabPageErgebnisse
+        Assert.Equal(6, form.dgvShowResults.Rows.Count)
+        Quit(form)
+    End Sub
 End Class
