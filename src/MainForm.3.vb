@@ -648,11 +648,11 @@ Partial Public Class MainForm
 
             ' Column 5 shows the epoch derived from the player and is never read back.
             dgvSpielerListe.Rows(e.RowIndex).Cells(5).Value = player.epoche
-            _loading = False
             ' Games show player data, so they are told about the change, and dummy games in the
             ' grid are redrawn.
             _actTournament.roundlist.announceChangeToGames()
             refreshDummyGamesInGrid()
+            _loading = False
             _actTournament.dirty = True
 
         End If

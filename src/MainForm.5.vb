@@ -451,7 +451,9 @@ Partial Public Class MainForm
             'Change all users to dummy where the other users have played against this player
 
             _actTournament.roundlist.getRound(scrollBarSelectRound.Value).announceChangeToGames()
+            _loading = True
             refreshDummyGamesInGrid()
+            _loading = False
             _actTournament.dirty = True
         Catch ex As Exception
             e.Cancel = True

@@ -113,4 +113,21 @@ Public Class EditRoundTests
         Assert.All(secondGames, Sub(g) Assert.False(g.player1.getGames().Contains(g)))
         Quit(form)
     End Sub
+
+    ''' <summary>The ScoredRound: 13 : 7 and 12 : 12 give an average of 11 for Wolf's bye.</summary>
+    <Fact>
+    Sub AnAverageByeFollowsItsRoundAfterAPlayerIsEditedOrAGameDeleted()
+        Dim form = Start()
+        Dim t = ScoredRound(form, Sub(d) d.rbScoringAverage.Checked = True)
+        Dim bye = RoundTests.Games(t, 1).OfType(Of clDummyGame).Single()
+        Assert.Equal(11.0, bye.scorePlayer1)
+        TypeCell(form.dgvSpielerListe, 0, 7, "2")
+        TypeCell(form.dgvShowRound, GameRow(form, "Koch"), 6, "20")
+        Assert.Equal(13.0, bye.scorePlayer1)
+        form.btnAllowEditRound.PerformClick()
+        DeleteRow(form.dgvShowRound, GameRow(form, "Koch"))
+        TypeCell(form.dgvShowRound, GameRow(form, "Schulz"), 6, "15")
+        Assert.Equal(11.0, bye.scorePlayer1)
+        Quit(form)
+    End Sub
 End Class
