@@ -606,6 +606,7 @@ Partial Public Class MainForm
                     If playerAct.pool <> 0 And playerAct.pool = playerToPair.pool Then
                         'Pairung geht gegen BR
                         i_playerList = i_playedList + 1
+                        playerInSameBracket = Nothing
                         ' Searches below the candidate for the first player of another pool whose
                         ' AT(False) + maxAltDistance is not below the candidate's. Example: with
                         ' maxAltDistance 2 and a candidate at 10, a player at 8 is accepted but
@@ -617,6 +618,8 @@ Partial Public Class MainForm
                                 'wenn ein neues Spiel möglich ist, müssen für die Prüfung die Spieler aus der BR rausgenommen werden
                                 playerInSameBracket = Nothing
                             ElseIf playerInSameBracket.getTotalScore(False) + maxAltDistance < playerToPair.getTotalScore(False) Then
+                                playerInSameBracket = Nothing
+                            ElseIf playerAct.playedAgainst(playerInSameBracket) Then
                                 playerInSameBracket = Nothing
                             End If
                             i_playerList += 1

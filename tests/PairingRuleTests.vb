@@ -42,30 +42,48 @@ Public Class PairingRuleTests
         Quit(form)
     End Sub
 
-    ''' <summary>Round 1: Meier 20 : 0 Koch, Schulz 10 : 8 Weber; Meier and Schulz share a pool.
-    ''' The British system pairs Meier with another pool's player only within the distance.</summary>
-    <Theory>
-    <InlineData(1, "Meier-Schulz")>
-    <InlineData(2, "Meier-Weber")>
-    Sub BritishSystemTakesAnotherPoolsPlayerWithinTheDistance(distance As Integer, expected As String)
+    ''' <summary>Round 1 by hand, each game as its two players and their scores; Meier and
+    ''' Schulz share a pool. Returns the pairs of the British round 2, sorted.</summary>
+    Private Shared Function BritishRound2(distance As Integer, ParamArray games()() As String) As List(Of String)
         Dim form = Start()
         Dim t = NewTournament(form, "Britisch")
-        TypePlayers(form, {"Meier", "Hans"}, {"Schulz", "Eva"}, {"Weber", "Udo"}, {"Koch", "Ina"})
+        TypePlayers(form, games.SelectMany(Function(g) g.Take(2)).Select(Function(n) New Object() {n}).ToArray())
         form.tabConMain.SelectedTab = form.TabPageRundenVerwaltung
         form.ManuellToolStripMenuItem.PerformClick()
-        AddGame(form, "Meier", "Koch")
-        AddGame(form, "Schulz", "Weber")
+        For Each g In games
+            AddGame(form, g(0), g(1))
+        Next
         form.btnAllowEditRound.PerformClick()
-        TypeCell(form.dgvShowRound, GameRow(form, "Meier"), 6, "20")
-        TypeCell(form.dgvShowRound, GameRow(form, "Meier"), 7, "0")
-        TypeCell(form.dgvShowRound, GameRow(form, "Schulz"), 6, "10")
-        TypeCell(form.dgvShowRound, GameRow(form, "Schulz"), 7, "8")
+        For Each g In games
+            TypeCell(form.dgvShowRound, GameRow(form, g(0)), 6, g(2))
+            TypeCell(form.dgvShowRound, GameRow(form, g(0)), 7, g(3))
+        Next
         NewPool(form, "Nord", "Meier", "Schulz")
         form.cBxBritishSystem.Checked = True
         form.nudMaxAltDistance.Value = distance
         form.SchweizerSystemMitPoolToolStripMenuItem.PerformClick()
-        Assert.Contains(expected, RoundTests.Pairs(t, 2))
+        Dim pairs = RoundTests.Pairs(t, 2).OrderBy(Function(p) p).ToList()
         Quit(form)
+        Return pairs
+    End Function
+
+    ''' <summary>Meier 20 : 0 Koch, Schulz 10 : 8 Weber: the British system pairs Meier with
+    ''' another pool's player only within the distance.</summary>
+    <Theory>
+    <InlineData(1, "Meier-Schulz")>
+    <InlineData(2, "Meier-Weber")>
+    Sub BritishSystemTakesAnotherPoolsPlayerWithinTheDistance(distance As Integer, expected As String)
+        Assert.Contains(expected, BritishRound2(distance, {"Meier", "Koch", "20", "0"}, {"Schulz", "Weber", "10", "8"}))
+    End Sub
+
+    ''' <summary>Meier 13 : 10 Koch, Schulz 12 : 5 Roth, Weber 9 : 6 Wolf: Koch, the first
+    ''' other-pool player within the distance, has met Meier already.</summary>
+    <Theory>
+    <InlineData(2, "Koch-Weber Meier-Schulz Wolf-Roth")>
+    <InlineData(3, "Meier-Weber Schulz-Koch Wolf-Roth")>
+    Sub BritishSystemNeverTakesAnOpponentMetBefore(distance As Integer, expected As String)
+        Dim pairs = BritishRound2(distance, {"Meier", "Koch", "13", "10"}, {"Schulz", "Roth", "12", "5"}, {"Weber", "Wolf", "9", "6"})
+        Assert.Equal(expected, String.Join(" ", pairs))
     End Sub
 
     <Fact>
