@@ -99,4 +99,17 @@ Public Class PairingRuleTests
         Assert.Equal({"Koch-Schulz", "Weber-Meier"}, RoundTests.Pairs(t, 1).OrderBy(Function(p) p))
         Quit(form)
     End Sub
+
+    <Fact>
+    Sub HistoricRoundPairsArmiesFromDifferentBooks()
+        Dim form = Start()
+        Dim t = NewTournament(form, "Zwei Bücher")
+        TypePlayers(form, {"Meier", "Hans", "Carthaginian", "200", True}, {"Koch", "Ina", "Byzantine", "1000"})
+        Using box As New Dialogs()
+            form.HistorischToolStripMenuItem.PerformClick()
+            Assert.Empty(box.Messages)
+        End Using
+        Assert.Equal({"Meier-Koch"}, RoundTests.Pairs(t, 1))
+        Quit(form)
+    End Sub
 End Class
