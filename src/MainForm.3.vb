@@ -418,6 +418,29 @@ Partial Public Class MainForm
 
             Next
 
+            'Read team bye games from file
+            elemList = xmldoc.GetElementsByTagName("DummyTeamSpiel")
+            For Each elem In elemList
+
+                playerID = getValueFromSingleXmlNode(elem, "Spieler1ID")
+                teamWhite = getPlayerById(playerID)
+
+                teamGame = New clDummyTeamGame(elem, teamWhite, _actTournament.dummyTeam, _actTournament.settings)
+
+                If _actTournament.roundlist.roundCount < teamGame.round Then
+
+                    roundGameContainer = _actTournament.roundlist.createNewRound(teamGame.round)
+
+                Else
+
+                    roundGameContainer = _actTournament.roundlist.getRound(teamGame.round)
+
+                End If
+
+                roundGameContainer.addGame(teamGame)
+
+            Next
+
             'Read Games from file
             elemList = xmldoc.GetElementsByTagName("Spiel")
             For Each elem In elemList

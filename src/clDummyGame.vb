@@ -87,25 +87,6 @@ Public Class clDummyGame
     End Sub
 
     Public Overrides Sub write2Xml(xmlWr As Xml.XmlTextWriter)
-        With xmlWr
-            .WriteStartElement("DummySpiel")
-            .WriteStartElement("Runde")
-            .WriteValue(round)
-            .WriteEndElement()
-            .WriteStartElement("Spieler1ID")
-            .WriteValue(player1.id)
-            .WriteEndElement()
-            .WriteStartElement("Score-Spieler1")
-            .WriteValue(scorePlayer1)
-            .WriteEndElement()
-            .WriteStartElement("Score-Spieler2")
-            .WriteValue(scorePlayer2)
-            .WriteEndElement()
-            ' Element name must match the one read in the XML constructor.
-            .WriteStartElement("scorePlayer1Changed")
-            .WriteValue(_scorePlayer1Changed)
-            .WriteEndElement()
-            .WriteEndElement()
-        End With
+        writeDummyGame2Xml(xmlWr, "DummySpiel", _scorePlayer1Changed)
     End Sub
 End Class

@@ -13,6 +13,13 @@ Public Class clDummyTeamGame
         MyBase.New(player1, player2, settings)
     End Sub
 
+    Public Sub New(ByVal element As XmlElement, ByVal player1 As clTeam, ByVal player2 As clDummyTeam, ByVal settings As clTournamentSettingsContainer)
+        MyBase.New(element, player1, player2, settings)
+        ' Restores the manual flag that write2Xml saves, so a score set by hand stays.
+        Dim e As XmlNode = element.SelectSingleNode("scorePlayer1Changed")
+        If e IsNot Nothing Then _scorePlayer1Changed = XmlConvert.ToBoolean(e.InnerText)
+    End Sub
+
     Public Overrides Property scorePlayer1 As Double
         Get
             Return MyBase.scorePlayer1
@@ -71,10 +78,7 @@ Public Class clDummyTeamGame
         End If
     End Sub
 
-    ''' <summary>
-    ''' Writes nothing, so neither scores nor the manual flag of a team bye game are saved.
-    ''' </summary>
     Public Overrides Sub write2Xml(xmlWr As Xml.XmlTextWriter)
-
+        writeDummyGame2Xml(xmlWr, "DummyTeamSpiel", _scorePlayer1Changed)
     End Sub
 End Class

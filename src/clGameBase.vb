@@ -204,4 +204,31 @@ Public MustInherit Class clGameBase
 
     Public MustOverride Sub write2Xml(ByVal xmlWr As XmlTextWriter)
 
+    ''' <summary>
+    ''' Writes a bye game under the element name given, with the flag that player 1's score was set
+    ''' by hand.
+    ''' </summary>
+    Protected Sub writeDummyGame2Xml(ByVal xmlWr As XmlTextWriter, ByVal elementName As String, ByVal scorePlayer1Changed As Boolean)
+        With xmlWr
+            .WriteStartElement(elementName)
+            .WriteStartElement("Runde")
+            .WriteValue(round)
+            .WriteEndElement()
+            .WriteStartElement("Spieler1ID")
+            .WriteValue(player1.id)
+            .WriteEndElement()
+            .WriteStartElement("Score-Spieler1")
+            .WriteValue(scorePlayer1)
+            .WriteEndElement()
+            .WriteStartElement("Score-Spieler2")
+            .WriteValue(scorePlayer2)
+            .WriteEndElement()
+            ' Element name must match the one read in the XML constructor.
+            .WriteStartElement("scorePlayer1Changed")
+            .WriteValue(scorePlayer1Changed)
+            .WriteEndElement()
+            .WriteEndElement()
+        End With
+    End Sub
+
 End Class

@@ -139,6 +139,39 @@ Public Class MoreSaveLoadTests
         Quit(form)
     End Sub
 
+    Private Shared Function TeamStandings(form As MainForm) As List(Of String)
+        form.tabConMain.SelectedTab = form.TabPageErgebnisse
+        form.cBxSelectPeriod.SelectedIndex = 0
+        form.ScrollBarSelectResultRound.Value = 2
+        GetType(ScrollBar).GetMethod("OnScroll", Flags).Invoke(form.ScrollBarSelectResultRound, {New ScrollEventArgs(ScrollEventType.ThumbPosition, 2)})
+        Return form.dgvShowResults.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join(" ", r.Cells(0).Value, r.Cells(1).Value, r.Cells(3).Value)).ToList()
+    End Function
+
+    ''' <summary>A third team joins the team event; its Swiss round 2 has a bye, scored by hand.</summary>
+    <Fact>
+    Sub SavedTeamByeComesBackWithItsScore()
+        Dim form = Start()
+        Dim dir = Environment.CurrentDirectory
+        BuildTeamEvent(form)
+        TypePlayers(form, {"Wolf", "Tom"}, {"Roth", "Max"})
+        form.tabConMain.SelectedTab = form.TabPageTeamVerwaltung
+        TypeTeam(form, "Grün")
+        DropPlayer(form, 0, 7)
+        DropPlayer(form, 0, 8)
+        form.tabConMain.SelectedTab = form.TabPageRundenVerwaltung
+        form.NeuSchweizerSystemToolStripMenuItem.PerformClick()
+        Dim byeRow = form.dgvShowRound.Rows.Cast(Of DataGridViewRow).Single(Function(r) TypeOf r.Tag Is clDummyTeamGame)
+        TypeCell(form.dgvShowRound, byeRow.Index, 6, "15")
+        Dim before = TeamStandings(form)
+        Dim saved = Path.Combine(dir, "saved.xml")
+        Assert.Empty(SaveAs(form, saved))
+        Assert.Empty(Load(form, saved))
+        Dim bye = RoundTests.Games(Tournament(form), 2).OfType(Of clDummyTeamGame).Single()
+        Assert.Equal(Tuple.Create(CType(byeRow.Tag, clDummyTeamGame).player1.name, 15.0), Tuple.Create(bye.player1.name, bye.scorePlayer1))
+        Assert.Equal(before, TeamStandings(form))
+        Quit(form)
+    End Sub
+
     <Fact>
     Sub VersionZeroFileLoadsAndAFileThatIsNoTournamentChangesNothing()
         Dim form = Start()
