@@ -418,27 +418,12 @@ Partial Public Class MainForm
 
             Next
 
-            'Read team bye games from file
-            elemList = xmldoc.GetElementsByTagName("DummyTeamSpiel")
-            For Each elem In elemList
-
+            'Read team bye games from file; createNewRound finds the round or makes it
+            For Each elem In xmldoc.GetElementsByTagName("DummyTeamSpiel")
                 playerID = getValueFromSingleXmlNode(elem, "Spieler1ID")
                 teamWhite = getPlayerById(playerID)
-
                 teamGame = New clDummyTeamGame(elem, teamWhite, _actTournament.dummyTeam, _actTournament.settings)
-
-                If _actTournament.roundlist.roundCount < teamGame.round Then
-
-                    roundGameContainer = _actTournament.roundlist.createNewRound(teamGame.round)
-
-                Else
-
-                    roundGameContainer = _actTournament.roundlist.getRound(teamGame.round)
-
-                End If
-
-                roundGameContainer.addGame(teamGame)
-
+                _actTournament.roundlist.createNewRound(teamGame.round).addGame(teamGame)
             Next
 
             'Read Games from file

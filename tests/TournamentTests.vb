@@ -147,7 +147,8 @@ Public Class MoreSaveLoadTests
         Return form.dgvShowResults.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join(" ", r.Cells(0).Value, r.Cells(1).Value, r.Cells(3).Value)).ToList()
     End Function
 
-    ''' <summary>A third team joins the team event; its Swiss round 2 has a bye, scored by hand.</summary>
+    ''' <summary>A third team joins the team event; round 2, paired by hand, gives Blau the bye, which
+    ''' is scored by hand.</summary>
     <Fact>
     Sub SavedTeamByeComesBackWithItsScore()
         Dim form = Start()
@@ -159,7 +160,9 @@ Public Class MoreSaveLoadTests
         DropPlayer(form, 0, 7)
         DropPlayer(form, 0, 8)
         form.tabConMain.SelectedTab = form.TabPageRundenVerwaltung
-        form.NeuSchweizerSystemToolStripMenuItem.PerformClick()
+        form.ManuellToolStripMenuItem.PerformClick()
+        AddGame(form, "Rot", "Grün")
+        form.btnAllowEditRound.PerformClick()
         Dim byeRow = form.dgvShowRound.Rows.Cast(Of DataGridViewRow).Single(Function(r) TypeOf r.Tag Is clDummyTeamGame)
         TypeCell(form.dgvShowRound, byeRow.Index, 6, "15")
         Dim before = TeamStandings(form)
@@ -167,7 +170,7 @@ Public Class MoreSaveLoadTests
         Assert.Empty(SaveAs(form, saved))
         Assert.Empty(Load(form, saved))
         Dim bye = RoundTests.Games(Tournament(form), 2).OfType(Of clDummyTeamGame).Single()
-        Assert.Equal(Tuple.Create(CType(byeRow.Tag, clDummyTeamGame).player1.name, 15.0), Tuple.Create(bye.player1.name, bye.scorePlayer1))
+        Assert.Equal(Tuple.Create("Blau", 15.0), Tuple.Create(bye.player1.name, bye.scorePlayer1))
         Assert.Equal(before, TeamStandings(form))
         Quit(form)
     End Sub
