@@ -1,5 +1,5 @@
 Public Class StandingsPoolsTeamsTests
-    Private Shared Function Shown(grid As DataGridView, ParamArray columns() As Integer) As List(Of String)
+    Friend Shared Function Shown(grid As DataGridView, ParamArray columns() As Integer) As List(Of String)
         Return grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) String.Join(" ", columns.Select(Function(c) If(r.Cells(c).Value, "").ToString()))).ToList()
     End Function
 

@@ -144,7 +144,7 @@ Public Class MoreSaveLoadTests
         form.cBxSelectPeriod.SelectedIndex = 0
         form.ScrollBarSelectResultRound.Value = 2
         GetType(ScrollBar).GetMethod("OnScroll", Flags).Invoke(form.ScrollBarSelectResultRound, {New ScrollEventArgs(ScrollEventType.ThumbPosition, 2)})
-        Return form.dgvShowResults.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join(" ", r.Cells(0).Value, r.Cells(1).Value, r.Cells(3).Value)).ToList()
+        Return StandingsPoolsTeamsTests.Shown(form.dgvShowResults, 0, 1, 3)
     End Function
 
     ''' <summary>A third team joins the team event; round 2, paired by hand, gives Blau the bye, which
