@@ -78,12 +78,13 @@ Public Class clArmyListBookContainer
         Dim armyList As clArmyList
         Dim i As Integer
         Dim low As Integer = 0
-        ' Requires a non-empty list and a name that is not Nothing. The loop can stop with high <=
-        ' low on a mismatch, so the match is checked again below.
+        ' Requires a name that is not Nothing; an empty list finds nothing. The loop can stop with
+        ' high <= low on a mismatch, so the match is checked again below.
         Dim high As Integer = _alphaArmyList.Count - 1
         Dim half As Integer = (high + low) \ 2
         Dim down As Boolean = False
         armyList = Nothing
+        If _alphaArmyList.Count = 0 Then Return armyList
         Do While (_alphaArmyList(half).listName.ToLower <> armyName.ToLower) And (high > low)
             If _alphaArmyList(half).listName.ToLower < armyName.ToLower Then
                 low = half + 1
@@ -110,7 +111,7 @@ Public Class clArmyListBookContainer
                     End If
                     i -= 1
                 Loop
-                If _alphaArmyList(i + 1).listName.ToLower = armyName.ToLower Then
+                If _alphaArmyList(i + 1).listName.ToLower = armyName.ToLower And _alphaArmyList(i + 1).book.epoche = _lastEpoche Then
                     armyList = _alphaArmyList(i + 1)
                 Else
                     'Gegenfall

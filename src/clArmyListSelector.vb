@@ -124,6 +124,7 @@ Public Class clArmyListSelector
     Private Sub dgvArmyLists_MouseDown(sender As Object, e As MouseEventArgs) Handles dgvArmyLists.MouseDown
         Dim Y, H, intThreshold As Integer
         Dim rowIndex As Integer = 0
+        If dgvArmyLists.Rows.Count = 0 Then Exit Sub
         'Get the bound for the first row
         Y = dgvArmyLists.GetRowDisplayRectangle(rowIndex, True).Location.Y
         H = dgvArmyLists.GetRowDisplayRectangle(rowIndex, True).Height

@@ -34,7 +34,7 @@ Public Class clPoolManager
 
         Dim p As clPlayerBase
         For Each p In _playerList
-            If _poolList.Item(p.pool) IsNot Nothing Then
+            If getPoolByNumber(p.pool) IsNot Nothing Then
                 _poolList.Item(p.pool).pool.Add(p)
             Else
                 p.pool = 0
@@ -91,7 +91,7 @@ Public Class clPoolManager
         ' Players are sorted in only after all pools exist, since their pool field indexes the
         ' list.
         For Each p In _playerList
-            If _poolList.Item(p.pool) IsNot Nothing Then
+            If getPoolByNumber(p.pool) IsNot Nothing Then
                 _poolList.Item(p.pool).pool.Add(p)
             Else
                 p.pool = 0
@@ -135,7 +135,7 @@ Public Class clPoolManager
     Public Sub addPlayer(ByVal player As clPlayerBase)
 
         _playerList.Add(player)
-        If _poolList.Item(player.pool) IsNot Nothing Then
+        If getPoolByNumber(player.pool) IsNot Nothing Then
             _poolList.Item(player.pool).pool.Add(player)
         Else
             player.pool = 0
@@ -158,7 +158,7 @@ Public Class clPoolManager
     ''' Verschieben des angegebenen Spieler
     ''' </summary>
     Public Sub moveToPool(ByVal player As clPlayerBase, ByVal pool As Integer)
-        If _poolList.Item(pool) IsNot Nothing Then
+        If getPoolByNumber(pool) IsNot Nothing Then
             ' Remove before reassigning player.pool, because the old pool is found through it.
             _poolList.Item(player.pool).pool.Remove(player)
 

@@ -190,7 +190,7 @@ Public Class clPrintHandler
 
         'Footer mit der Seitennummer und sonstigen Daten
         StringWidth = ev.Graphics.MeasureString(_pageNum, printFontPageNumber).Width
-        xPosPageNumber = ((xPosStart + xPosEnd) - (xPosPageNumber)) \ 2
+        xPosPageNumber = ((xPosStart + xPosEnd) - StringWidth) \ 2
         ' The page number sits one page-number height above the bottom margin, under the footer
         ' rule.
         ev.Graphics.DrawString(_pageNum, printFontPageNumber, Brushes.Black, xPosPageNumber, yPosEnd - printFontPageNumber.Height, New StringFormat)
@@ -728,7 +728,8 @@ Public Class clPrintHandler
 
             _playerPosition = 1 'Fangt immer mit Platz 1 an zu zählen
             ' _lastPoints and the counters are fields because places keep counting across pages.
-            _lastPoints = 0.0
+            ' NaN equals no score, so the first row always opens place 1.
+            _lastPoints = Double.NaN
 
             If Not _translator Is Nothing Then
                 _resultheadline = _translator.getTranslation(userStrings.printerTabelleTitel)
@@ -977,6 +978,8 @@ Public Class clPrintHandler
 
             ' Cloning the pool means printing empties the copy and not the pool held by the pool
             ' manager. The header for the new pool is printed on the next pass of the outer loop.
+            ' Players left over at the page end keep the pool for the next page.
+            If _playerList.Count > 0 Then Exit While
             If _actPoolNumber < _poolManager.poolCount Then
                 'Anfang des neuen Pools vorbereiten, nach dem Ende des jetzt zu druckenden.
                 _playerList = _poolManager.getPoolByNumber(_actPoolNumber).Clone

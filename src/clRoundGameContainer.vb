@@ -276,8 +276,8 @@ Public Class clRoundGameContainer
             Dim dblSum As Double = 0
             Dim gameCounter As Integer = 0
 
-            For Each game As clGame In _gameList
-                If Not TypeOf game Is clDummyGame Then
+            For Each game As clGameBase In _gameList
+                If Not TypeOf game Is clDummyGame And Not TypeOf game Is clDummyTeamGame Then
                     dblSum += game.scorePlayer1 + game.scorePlayer2
                     gameCounter += 1
                 End If

@@ -67,7 +67,7 @@ Public Class clTeamGame
                 ' The slot comes from player1's position in either team. A game whose player1 is
                 ' not found is dropped.
                 posNr = Me.getPlayerPosition(plr1)
-                If posNr >= 0 Then
+                If posNr >= 0 And plr1 IsNot Nothing Then
                     Me.gameList(posNr) = tmpGame
                 End If
             Next

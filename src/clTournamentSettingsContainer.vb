@@ -137,6 +137,7 @@ Public Class clTournamentSettingsContainer
         _epoche = "AM"
         _teamEvent = False
         _teamSize = 0
+        _periodNameList = New List(Of String)
         _lastUsedBook = 0
         _dummyGameScoring = dummyGameScoring.zero
         _dummyGamePosition = dummyGamePosition.bottom

@@ -55,6 +55,7 @@ Public Class clTranslator
             dlgSL.ShowDialog()
             ' Taken from the dialog however it was closed.
             language = dlgSL.language
+            dlgSL.Dispose()
         Catch ex As Exception
             MsgBox("Sprachauswahl konnte nicht geladen werden." & Environment.NewLine & ex.Message)
         End Try
