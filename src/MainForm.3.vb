@@ -144,16 +144,20 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub getFileName()
+    ''' <summary>
+    ''' Asks for the file name. A cancelled dialog keeps the name the tournament had and returns
+    ''' False.
+    ''' </summary>
+    Private Function getFileName() As Boolean
         Dim savedialog As New SaveFileDialog()
         savedialog.Filter = "XML-Dateien (*.xml)|*.xml|Alle Dateien (*.*)|*.*"
         ' Removes everything except word characters, '.', '@' and '-'. For example, "Spring Cup
         ' 2/3" becomes "SpringCup23.xml".
         savedialog.FileName = System.Text.RegularExpressions.Regex.Replace(_actTournament.tournamentName, "[^\w\.@-]", "") + ".xml"
-        savedialog.ShowDialog()
+        If savedialog.ShowDialog() <> DialogResult.OK Then Return False
         _actTournament.fileName = savedialog.FileName
-
-    End Sub
+        Return True
+    End Function
 
     Private Sub SpeichernToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles SpeichernToolStripMenuItem.Click
         ' Save asks for a file name only when there is none yet. Save As always asks.
@@ -537,6 +541,9 @@ Partial Public Class MainForm
             _tournamentList.Remove(_actTournament)
             _actTournament = lastSettings
             showTournament()
+            If _translator IsNot Nothing Then errormsg = _translator.getTranslation(userStrings.messageErrorWhileLoading)
+            If errormsg = "" Then errormsg = "Fehler beim Laden der Datei."
+            MsgBox(errormsg)
         End Try
         _loading = False
 
@@ -554,18 +561,18 @@ Partial Public Class MainForm
         If version = 0 Then
 
             ' convert text-boolean values to xml-boolean value
-            xmldoc.InnerXml = System.Text.RegularExpressions.Regex.Replace(xmldoc.InnerXml, "Wahr", "true")
-            xmldoc.InnerXml = System.Text.RegularExpressions.Regex.Replace(xmldoc.InnerXml, "Falsch", "false")
+            ' Only whole element values are rewritten, so names keep their text and commas.
+            xmldoc.InnerXml = System.Text.RegularExpressions.Regex.Replace(xmldoc.InnerXml, ">Wahr<", ">true<")
+            xmldoc.InnerXml = System.Text.RegularExpressions.Regex.Replace(xmldoc.InnerXml, ">Falsch<", ">false<")
 
-            xmldoc.InnerXml = System.Text.RegularExpressions.Regex.Replace(xmldoc.InnerXml, ",", ".")
+            xmldoc.InnerXml = System.Text.RegularExpressions.Regex.Replace(xmldoc.InnerXml, ">(-?\d+),(\d+)<", ">$1.$2<")
 
         End If
     End Sub
 
     Private Sub SpeichernUnterToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles SpeichernUnterToolStripMenuItem.Click
 
-        getFileName()
-        saveTournament()
+        If getFileName() Then saveTournament()
 
     End Sub
 
@@ -732,13 +739,15 @@ Partial Public Class MainForm
             ' -------------------------
             row = 0
             ' Rows are walked until the bottom of the current row lies below the drop point, which
-            ' gives the row under the cursor.
-            While dataGridBottom < e.Y - yPos
+            ' gives the row under the cursor. A drop below the last row stops at the last row.
+            While dataGridBottom < e.Y - yPos And row < dgvSpielerListe.Rows.Count - 1
                 row += 1
                 actBottom = dgvSpielerListe.GetRowDisplayRectangle(row, True).Location.Y
                 actHeight = dgvSpielerListe.GetRowDisplayRectangle(row, True).Height
                 dataGridBottom = actBottom + actHeight
             End While
+            ' The new-row line holds no player yet and takes no list.
+            If dgvSpielerListe.Rows(row).Tag Is Nothing Then Exit Sub
 
             ' paste armylist in playerlist and repaint cellcolor if necessary
             _loading = True

@@ -451,6 +451,8 @@ Partial Public Class MainForm
             End If
 
         Catch ex As Exception
+            ' The handler may have set _loading before the value failed to convert.
+            _loading = False
             If Not _translator Is Nothing Then
                 translation = _translator.getTranslation(userStrings.messageOnlyEnterNumbers)
             End If

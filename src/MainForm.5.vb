@@ -63,11 +63,12 @@ Partial Public Class MainForm
             newGame = New clTeamGame(player1, player2, _actTournament.settings)
         End If
 
-        ' The round number is set only when a matching game type was found.
-        If Not newGame Is Nothing Then newGame.round = round
-
-        newGame.ATplayer1 = 0
-        newGame.ATplayer2 = 0
+        ' The round number and AT are set only when a matching game type was found.
+        If Not newGame Is Nothing Then
+            newGame.round = round
+            newGame.ATplayer1 = 0
+            newGame.ATplayer2 = 0
+        End If
         Return newGame
     End Function
 
@@ -505,6 +506,8 @@ Partial Public Class MainForm
                 Else
                     newGame = creategame(player1, player2, curRound)
                 End If
+                ' No game type fits the pair, e.g. a single player against the team bye.
+                If newGame Is Nothing Then Exit Sub
                 'add to game list
                 _actTournament.roundlist.getRound(curRound).addGame(newGame)
 
@@ -631,11 +634,12 @@ Partial Public Class MainForm
 
             _printHandler.printTeamList(playerlist)
         End If
-        If tabConMain.SelectedTab Is TabPageRundenVerwaltung Then
+        ' The round and results pages print only once a round exists.
+        If tabConMain.SelectedTab Is TabPageRundenVerwaltung And _actTournament.roundlist.roundCount > 0 Then
             playerlist = _actTournament.roundlist.getRound(scrollBarSelectRound.Value).gameList.Clone
             _printHandler.printGameResults(playerlist, scrollBarSelectRound.Value, _actTournament.roundlist.getRound(scrollBarSelectRound.Value).name)
         End If
-        If tabConMain.SelectedTab Is TabPageErgebnisse Then
+        If tabConMain.SelectedTab Is TabPageErgebnisse And _actTournament.roundlist.roundCount > 0 Then
             If _actTournament.settings.teamEvent Then
                 ' A period is only used in team events. summedupPoints is True only in a team
                 ' event with the first period entry selected.
@@ -651,6 +655,7 @@ Partial Public Class MainForm
 
     Private Sub NurPaarungenDruckenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NurPaarungenDruckenToolStripMenuItem.Click
         Dim gamelist As ArrayList
+        If _actTournament.roundlist.roundCount = 0 Then Exit Sub
         gamelist = _actTournament.roundlist.getRound(scrollBarSelectRound.Value).gameList.Clone
         _printHandler.printPairings(gamelist, scrollBarSelectRound.Value, _actTournament.roundlist.getRound(scrollBarSelectRound.Value).name)
     End Sub

@@ -518,11 +518,13 @@ Partial Public Class MainForm
         End If
 
         ' These settings are saved even when closing was cancelled above. Size and location are
-        ' taken as they are in the current window state.
+        ' taken as they are in the current window state; a minimized window gives the size and
+        ' place it had before.
+        Dim bounds As Rectangle = If(Me.WindowState = FormWindowState.Minimized, Me.RestoreBounds, Me.Bounds)
         Me._appSettings.windowState = formState
-        Me._appSettings.windowHeight = Me.Height
-        Me._appSettings.windowWidth = Me.Width
-        Me._appSettings.windowLocation = Me.Location
+        Me._appSettings.windowHeight = bounds.Height
+        Me._appSettings.windowWidth = bounds.Width
+        Me._appSettings.windowLocation = bounds.Location
         Me._appSettings.save(Me._tournamentList)
 
     End Sub
@@ -829,15 +831,20 @@ Partial Public Class MainForm
                 games = curPlayer.getGames()
                 ' ArrayList.Sort without a comparer uses clGame's own IComparable order. Both
                 ' loops below walk this same sorted list, so opponent n and score n come from the
-                ' same game. Each game writes one field, so a player with fewer games than rounds
-                ' gets a shorter row under the same headers.
+                ' same game. A round without a game holds Nothing and writes an empty field, so
+                ' each field stays under its round's header.
                 games.Sort()
+                For nRound = 1 To Me._actTournament.roundlist.roundCount
+                    If Not curPlayer.playedInRound(nRound) Then games.Insert(nRound - 1, Nothing)
+                Next
 
                 ' write opponents
                 For Each gl In games
                     ' Is compares references, so this relies on each game holding the same player
                     ' objects as the player list.
-                    If gl.player1 Is curPlayer Then
+                    If gl Is Nothing Then
+                        csvFile.Write(sep)
+                    ElseIf gl.player1 Is curPlayer Then
                         csvFile.Write(gl.player2.id & sep)
                     Else
                         csvFile.Write(gl.player1.id & sep)
@@ -846,7 +853,9 @@ Partial Public Class MainForm
 
                 ' write results
                 For Each gl In games
-                    If gl.player1 Is curPlayer Then
+                    If gl Is Nothing Then
+                        csvFile.Write(sep)
+                    ElseIf gl.player1 Is curPlayer Then
                         ' Format follows the current culture and may produce a decimal comma. It
                         ' becomes a dot so the number does not split into two CSV fields.
                         csvFile.Write(Replace(Format(gl.scorePlayer1, Me._actTournament.settings.resultFormat), ",", ".") & sep)

@@ -22,7 +22,7 @@ Partial Public Class MainForm
             ' cannot be opened the import ends silently.
             _loading = True
             Try
-                sr = New StreamReader(filestr, System.Text.Encoding.UTF7)
+                sr = New StreamReader(filestr, System.Text.Encoding.Default)
             Catch ex As Exception
                 sr = Nothing
                 _loading = False
@@ -584,8 +584,9 @@ Partial Public Class MainForm
             actRow = 0
             ' Walks down the rows to the row under the cursor. team remembers the last team header
             ' passed, and posInTeam counts slot rows below it. Example: a header at row 4 and a
-            ' drop on row 6 give posInTeam 2, which is slot index 1.
-            While maxYPos < e.Y - xpos
+            ' drop on row 6 give posInTeam 2, which is slot index 1. A drop below the last row
+            ' stops there.
+            While maxYPos < e.Y - xpos And actRow < dgvTeams.Rows.Count
                 ypos = dgvTeams.GetRowDisplayRectangle(actRow, True).Location.Y
                 rowHeight = dgvTeams.GetRowDisplayRectangle(actRow, True).Height
                 maxYPos = ypos + rowHeight
@@ -597,8 +598,9 @@ Partial Public Class MainForm
                 End If
                 actRow = actRow + 1
             End While
-            ' A drop on a team header (posInTeam 0) or above the first team does nothing.
-            If Not team Is Nothing And posInTeam > 0 Then
+            ' A drop on a team header (posInTeam 0), above the first team or past the last slot
+            ' (the new-row line) does nothing.
+            If Not team Is Nothing AndAlso posInTeam > 0 AndAlso posInTeam <= team.playerList.Count Then
                 _loading = True
                 droppedPlayer = team.playerList(posInTeam - 1)
                 team.addPlayer(draggedPlayer, posInTeam - 1)

@@ -34,6 +34,17 @@ Public Class ArmyListTests
         Assert.Equal(Tuple.Create("Prussian", "N"), Tuple.Create(schulz.army, schulz.epoche))
         Assert.Equal("Prussian", grid.Rows(1).Cells(2).Value)
         Assert.Equal("", CType(t.playerlist(0), clPlayer).army)
+
+        ' a drop on the new-row line makes no player, and the grid still takes edits
+        rect = grid.GetRowDisplayRectangle(grid.NewRowIndex, True)
+        screen = grid.PointToScreen(New Drawing.Point(rect.X + 5, rect.Y + rect.Height \ 2))
+        GetType(Control).GetMethod("OnDragDrop", Flags).Invoke(grid, {New DragEventArgs(data, 0, screen.X, screen.Y, DragDropEffects.Copy, DragDropEffects.Copy)})
+        TypeCell(grid, 0, 7, "2")
+        Assert.Equal(Tuple.Create(2, 2.0), Tuple.Create(t.playerlist.Count, CType(t.playerlist(0), clPlayer).bonusMalus))
+
+        ' a press on a list without rows drags nothing
+        selector.dgvArmyLists.Rows.Clear()
+        GetType(Control).GetMethod("OnMouseDown", Flags).Invoke(selector.dgvArmyLists, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
         Quit(form)
     End Sub
 
@@ -49,5 +60,10 @@ Public Class ArmyListTests
         container.lastEpoche = "AM"
         player.army = "Swiss"
         Assert.Equal("AM", player.epoche)
+
+        ' a file without books resolves no army
+        Dim alone As New clPlayer(New clArmyListBookContainer(New Xml.XmlDocument()))
+        alone.army = "Swiss"
+        Assert.Equal(0, alone.armyListNumber)
     End Sub
 End Class

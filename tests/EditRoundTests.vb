@@ -42,6 +42,19 @@ Public Class EditRoundTests
     End Function
 
     <Fact>
+    Sub InATeamEventASinglePlayerGetsNoByeAndClosingGivesTheTeamsTheirs()
+        Dim form = Start()
+        Dim t = BuildTeamEvent(form)
+        TypePlayers(form, {"Wolf", "Tom"})
+        form.ManuellToolStripMenuItem.PerformClick()
+        AddGame(form, "Wolf", "*")
+        Assert.Equal(0, t.roundlist.getRound(2).gameCount)
+        form.btnAllowEditRound.PerformClick()
+        Assert.Equal({"Rot", "Blau"}, RoundTests.Games(t, 2).OfType(Of clDummyTeamGame).Select(Function(g) g.player1.name))
+        Quit(form)
+    End Sub
+
+    <Fact>
     Sub ResultsRecomputeScoresAndKeepScoresTypedByHand()
         Dim form = Start()
         Dim t = NewTournament(form, "Ergebnis", Sub(d)

@@ -15,13 +15,18 @@ Public Class PrintTests
         Quit(form)
     End Sub
 
-    <Fact>
-    Sub ALongListContinuesOnANumberedPage()
-        Dim form = Start()
+    ''' <summary>A tournament "Lang" with the players Spieler10 to Spieler69, imported.</summary>
+    Private Shared Sub SixtyPlayers(form As MainForm)
         NewTournament(form, "Lang")
         Dim csv = Path.Combine(Environment.CurrentDirectory, "players.csv")
         File.WriteAllLines(csv, Enumerable.Range(10, 60).Select(Function(i) "Spieler" & i & ",Vorname"))
         WithFile(form.SpielerdatenImportierenToolStripMenuItem, csv)
+    End Sub
+
+    <Fact>
+    Sub ALongListContinuesOnANumberedPage()
+        Dim form = Start()
+        SixtyPlayers(form)
         form.tabConMain.SelectedTab = form.TabPageSpieler
         Dim pages = Print(form.AktuelleSeiteDruckenToolStripMenuItem).Split({vbFormFeed}, StringSplitOptions.RemoveEmptyEntries).Select(AddressOf Lines).Where(Function(p) p.Count > 0).ToList()
         Assert.True(pages.Count > 1)
@@ -30,6 +35,18 @@ Public Class PrintTests
         Next
         Assert.Equal(60, pages.Sum(Function(p) p.Count - 2))
         Assert.Equal("Spieler69, Vorname", pages.Last()(pages.Last().Count - 2))
+        Quit(form)
+    End Sub
+
+    <Fact>
+    Sub APoolLongerThanAPageGoesOnOnTheNextPage()
+        Dim form = Start()
+        SixtyPlayers(form)
+        NewPool(form, "Nord", "Spieler1", "Spieler2", "Spieler3", "Spieler4")
+        NewPool(form, "Süd", "Spieler5", "Spieler6")
+        Dim printed = Lines(Print(form.AktuelleSeiteDruckenToolStripMenuItem))
+        Assert.Equal(60, printed.Where(Function(l) l.StartsWith("Spieler")).Count())
+        Assert.Equal("Pool 2: Süd", printed(printed.IndexOf("Spieler10, Vorname") + 1))
         Quit(form)
     End Sub
 
@@ -51,6 +68,31 @@ Public Class PrintTests
         Assert.Equal({"4 Meier, Hans 7.0", "5 Wolf, Tom 0.0", "1"}, table.Skip(5))
         NewPool(form, "Nord", "Meier")
         Assert.Equal({"Wertung - Pools", "Pool 1: Nord", "Meier, Hans", "1"}, Lines(Print(form.AktuelleSeiteDruckenToolStripMenuItem)))
+        Quit(form)
+    End Sub
+
+    <Fact>
+    Sub ATableWhoseLeaderHasNoPointsStartsAtPlaceOne()
+        Dim form = Start()
+        NewTournament(form, "Null")
+        TypePlayers(form, {"Meier", "Hans"}, {"Schulz", "Eva"})
+        form.tabConMain.SelectedTab = form.TabPageRundenVerwaltung
+        ' before the first round the round and results pages print nothing
+        Using box As New Dialogs()
+            form.NurPaarungenDruckenToolStripMenuItem.PerformClick()
+            form.AktuelleSeiteDruckenToolStripMenuItem.PerformClick()
+            form.tabConMain.SelectedTab = form.TabPageErgebnisse
+            form.AktuelleSeiteDruckenToolStripMenuItem.PerformClick()
+            Assert.Empty(box.Messages)
+        End Using
+        form.tabConMain.SelectedTab = form.TabPageRundenVerwaltung
+        form.ManuellToolStripMenuItem.PerformClick()
+        AddGame(form, "Meier", "Schulz")
+        form.btnAllowEditRound.PerformClick()
+        TypeCell(form.dgvShowRound, 0, 6, "0")
+        TypeCell(form.dgvShowRound, 0, 7, "0")
+        form.tabConMain.SelectedTab = form.TabPageErgebnisse
+        Assert.Equal({"1 Meier, Hans 0.0", "1 Schulz, Eva 0.0"}, Lines(Print(form.AktuelleSeiteDruckenToolStripMenuItem)).Skip(2).Take(2).OrderBy(Function(l) l))
         Quit(form)
     End Sub
 

@@ -54,4 +54,18 @@ Public Class ScoreRuleTests
         Assert.Equal(expected, bye.scorePlayer1)
         Assert.Equal(0.0, bye.scorePlayer2)
     End Sub
+
+    <Fact>
+    Sub TheAverageOfATeamRoundCountsItsTeamGames()
+        Dim s = Settings(False)
+        s.teamSize = 1
+        Dim red As New clTeam(1), blue As New clTeam(1)
+        red.addPlayer(New clPlayer(Nothing), 0)
+        blue.addPlayer(New clPlayer(Nothing), 0)
+        Dim match As New clTeamGame(red, blue, s)
+        match.gameList(0).scorePlayer1 = 14 : match.gameList(0).scorePlayer2 = 4
+        Dim round As New clRoundGameContainer(1, Nothing)
+        round.addGame(match)
+        Assert.Equal(9.0, round.averageScore)
+    End Sub
 End Class

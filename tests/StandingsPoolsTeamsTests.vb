@@ -74,6 +74,22 @@ Public Class StandingsPoolsTeamsTests
         Assert.Equal({"Rot", "Meier, Hans (1)", "(2)"}, Shown(form.dgvTeams, 0))
         Assert.Equal(3, Shown(form.dgvSpielerOhneTeam, 0).Count)
         Assert.Single(t.teamList)
+        ' a drop on the new-row line or below the last row places no one
+        DropPlayer(form, 0, form.dgvTeams.NewRowIndex)
+        DropPlayerAt(form, 0, form.dgvTeams.Height - 5)
+        Assert.Equal({"Rot", "Meier, Hans (1)", "(2)"}, Shown(form.dgvTeams, 0))
+        Assert.Equal(3, Shown(form.dgvSpielerOhneTeam, 0).Count)
         Quit(form)
+    End Sub
+
+    <Fact>
+    Sub APoolNumberThatNamesNoPoolLeavesThePlayerWithoutAPool()
+        Dim known As New clPlayer(Nothing) With {.pool = 2}
+        Dim manager As New clPoolManager(New ArrayList From {known}, Nothing, Nothing)
+        Dim late As New clPlayer(Nothing) With {.pool = 3}
+        manager.addPlayer(late)
+        manager.moveToPool(known, 4)
+        Assert.Equal({known, late}, manager.getPoolByNumber(0).Cast(Of clPlayer))
+        Assert.Equal({0, 0}, {known.pool, late.pool})
     End Sub
 End Class

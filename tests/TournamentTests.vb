@@ -101,14 +101,27 @@ Public Class SaveLoadTests
         Return t
     End Function
 
+    Private Shared Sub Cancelled(item As ToolStripMenuItem)
+        Using New Dialogs().AnswerCommon(Sub(d) CType(Field(Field(d, "owner"), "cancelButton"), Button).PerformClick())
+            item.PerformClick()
+        End Using
+    End Sub
+
     <Fact>
     Sub SavedTournamentComesBackEqual()
         Dim form = Start()
         Dim dir = Environment.CurrentDirectory
         BuildTournament(form)
         Dim first = Path.Combine(dir, "first.xml"), second = Path.Combine(dir, "second.xml")
+        ' a cancelled file dialog saves nothing
+        Cancelled(form.SpeichernToolStripMenuItem)
+        Assert.Empty(Directory.GetFiles(dir, "*.xml"))
         Assert.Empty(SaveAs(form, first))
         Assert.False(Tournament(form).dirty)
+        TypeCell(form.dgvSpielerListe, 0, 7, "2")
+        Cancelled(form.SpeichernUnterToolStripMenuItem)
+        Assert.Equal({first}, Directory.GetFiles(dir, "*.xml"))
+        Assert.True(Tournament(form).dirty)
         Assert.Empty(Load(form, first))
         Dim loaded = Tournament(form)
         Assert.Equal(first, loaded.fileName)
@@ -198,6 +211,12 @@ Public Class MoreSaveLoadTests
         Assert.Same(loaded, Tournament(form))
         Assert.Equal(2, form.TurnierToolStripMenuItem.DropDownItems.Count)
         Assert.Equal("Meier", form.dgvSpielerListe.Rows(0).Cells(0).Value)
+
+        ' a file with no settings loads with the defaults and saves again
+        File.WriteAllText(Path.Combine(dir, "beta.xml"), Text.RegularExpressions.Regex.Replace(File.ReadAllText(saved), "<Einstellungen>.*</Einstellungen>", "", Text.RegularExpressions.RegexOptions.Singleline))
+        Assert.Empty(Load(form, Path.Combine(dir, "beta.xml")))
+        Assert.Empty(SaveAs(form, Path.Combine(dir, "again.xml")))
+        Assert.Contains("<TeamGroesse>0</TeamGroesse>", File.ReadAllText(Path.Combine(dir, "again.xml")))
         Quit(form)
     End Sub
 

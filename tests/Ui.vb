@@ -209,10 +209,16 @@ Module TeamUi
     ''' <summary>Drags the free player in the given row onto the given row of the Teams grid:
     ''' MouseDown records the dragged row, the drop lands at the middle of the target row.</summary>
     Sub DropPlayer(form As MainForm, freeRow As Integer, teamsRow As Integer)
+        Dim rect = form.dgvTeams.GetRowDisplayRectangle(teamsRow, True)
+        DropPlayerAt(form, freeRow, rect.Y + rect.Height \ 2)
+    End Sub
+
+    ''' <summary>Drags the free player in the given row onto the Teams grid, y points below its
+    ''' top.</summary>
+    Sub DropPlayerAt(form As MainForm, freeRow As Integer, y As Integer)
         GetType(MainForm).GetField("_draggedPlayerIndex", Flags).SetValue(form, freeRow)
         Dim grid = form.dgvTeams
-        Dim rect = grid.GetRowDisplayRectangle(teamsRow, True)
-        Dim screen = grid.PointToScreen(New Drawing.Point(rect.X + 5, rect.Y + rect.Height \ 2))
+        Dim screen = grid.PointToScreen(New Drawing.Point(5, y))
         Dim data As New DataObject(form.dgvSpielerOhneTeam.Rows(freeRow).Tag)
         Dim args As New DragEventArgs(data, 0, screen.X, screen.Y, DragDropEffects.Copy, DragDropEffects.Copy)
         GetType(Control).GetMethod("OnDragDrop", Flags).Invoke(grid, {args})
