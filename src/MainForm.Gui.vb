@@ -102,9 +102,9 @@ Partial Public Class MainForm
         Dim teamString As String = ""
 
         ''''ändern, falls geändert
-        Me.dgvSpielerListe.Columns(6).Visible = Me._actTournament.settings.bgNumberFixed
-        Me.dgvShowRound.Columns(2).Visible = Not Me._actTournament.settings.bgNumberFixed
-        Me.dgvShowRound.Columns(3).Visible = Not Me._actTournament.settings.bgNumberFixed
+        Me.dgvSpielerListe.Columns(playerListColumn.bgnumber).Visible = Me._actTournament.settings.bgNumberFixed
+        Me.dgvShowRound.Columns(showRoundColumn.bgnumber1).Visible = Not Me._actTournament.settings.bgNumberFixed
+        Me.dgvShowRound.Columns(showRoundColumn.bgnumber2).Visible = Not Me._actTournament.settings.bgNumberFixed
 
         If Me._actTournament.settings.teamEvent Then
             ' IndexOf returns -1 while the tab is absent, so calling this again does not insert a
@@ -117,8 +117,8 @@ Partial Public Class MainForm
                 If _translator IsNot Nothing Then
                     teamString = _translator.getTranslation(userStrings.team)
 
-                    If teamString <> "" Then Me.dgvSpielerOhnePool.Columns(0).HeaderText = teamString
-                    If teamString <> "" Then Me.dgvSpielerImPool.Columns(0).HeaderText = teamString
+                    If teamString <> "" Then Me.dgvSpielerOhnePool.Columns(showPoolsColumn.player).HeaderText = teamString
+                    If teamString <> "" Then Me.dgvSpielerImPool.Columns(showPoolsColumn.player).HeaderText = teamString
                 End If
 
             End If
@@ -131,8 +131,8 @@ Partial Public Class MainForm
                 If _translator IsNot Nothing Then
                     teamString = _translator.getTranslation(userStrings.gridViewPoolsSpalteSpieler)
 
-                    If teamString <> "" Then Me.dgvSpielerOhnePool.Columns(0).HeaderText = teamString
-                    If teamString <> "" Then Me.dgvSpielerImPool.Columns(0).HeaderText = teamString
+                    If teamString <> "" Then Me.dgvSpielerOhnePool.Columns(showPoolsColumn.player).HeaderText = teamString
+                    If teamString <> "" Then Me.dgvSpielerImPool.Columns(showPoolsColumn.player).HeaderText = teamString
                 End If
 
             End If

@@ -250,38 +250,38 @@ Partial Public Class MainForm
             ' Column indices are fixed: name 0, first name 1, army 2, year 3, VChr 4, brigades 6.
             ' Column 5 is not touched here.
             If strTranslation <> "" Then
-                Me.dgvSpielerListe.Columns(0).HeaderText = strTranslation
+                Me.dgvSpielerListe.Columns(playerListColumn.name).HeaderText = strTranslation
             End If
 
             'tab spieler - spielerliste - spalte vorname
             strTranslation = _translator.getTranslation(userStrings.gridViewPlayerSpalteVorname)
             If strTranslation <> "" Then
-                Me.dgvSpielerListe.Columns(1).HeaderText = strTranslation
+                Me.dgvSpielerListe.Columns(playerListColumn.firstName).HeaderText = strTranslation
             End If
 
             'tab spieler - spielerliste - spalte armee
             strTranslation = _translator.getTranslation(userStrings.gridViewPlayerSpalteArmee)
             If strTranslation <> "" Then
-                Me.dgvSpielerListe.Columns(2).HeaderText = strTranslation
+                Me.dgvSpielerListe.Columns(playerListColumn.army).HeaderText = strTranslation
             End If
 
             'tab spieler - spielerliste - spalte brigaden
             strTranslation = _translator.getTranslation(userStrings.gridViewPlayerSpalteBGAnzahl)
             If strTranslation <> "" Then
-                Me.dgvSpielerListe.Columns(6).HeaderText = strTranslation
+                Me.dgvSpielerListe.Columns(playerListColumn.bgnumber).HeaderText = strTranslation
             End If
 
             'tab spieler - spielerliste - spalte jahr
             strTranslation = _translator.getTranslation(userStrings.gridViewPlayerSpalteJahr)
             If strTranslation <> "" Then
-                Me.dgvSpielerListe.Columns(3).HeaderText = strTranslation
+                Me.dgvSpielerListe.Columns(playerListColumn.year).HeaderText = strTranslation
             End If
 
 
             'tab spieler - spielerliste - spalte vchr
             strTranslation = _translator.getTranslation(userStrings.gridViewPlayerSpalteVChr)
             If strTranslation <> "" Then
-                Me.dgvSpielerListe.Columns(4).HeaderText = strTranslation
+                Me.dgvSpielerListe.Columns(playerListColumn.bc).HeaderText = strTranslation
             End If
 
 
@@ -303,49 +303,49 @@ Partial Public Class MainForm
             'runden tab - liste - spalte 1 spieler
             strTranslation = _translator.getTranslation(userStrings.gridViewRundeSpalteSpieler) & " 1"
             If strTranslation <> "" Then
-                Me.dgvShowRound.Columns(0).HeaderText = strTranslation
+                Me.dgvShowRound.Columns(showRoundColumn.player1).HeaderText = strTranslation
             End If
 
             'runden tab - liste - spalte 2 spieler
             strTranslation = _translator.getTranslation(userStrings.gridViewRundeSpalteSpieler) & " 2"
             If strTranslation <> "" Then
-                Me.dgvShowRound.Columns(1).HeaderText = strTranslation
+                Me.dgvShowRound.Columns(showRoundColumn.player2).HeaderText = strTranslation
             End If
 
             'runden tab - liste - brigaden 1
             strTranslation = _translator.getTranslation(userStrings.gridViewRundeBGAnzahl) & " 1"
             If strTranslation <> "" Then
-                Me.dgvShowRound.Columns(2).HeaderText = strTranslation
+                Me.dgvShowRound.Columns(showRoundColumn.bgnumber1).HeaderText = strTranslation
             End If
 
             'runden tab - liste - brigaden 2
             strTranslation = _translator.getTranslation(userStrings.gridViewRundeBGAnzahl) & " 2"
             If strTranslation <> "" Then
-                Me.dgvShowRound.Columns(3).HeaderText = strTranslation
+                Me.dgvShowRound.Columns(showRoundColumn.bgnumber2).HeaderText = strTranslation
             End If
 
             'runden tab - liste - attrition 1
             strTranslation = _translator.getTranslation(userStrings.gridViewRundeAttrition) & " 1"
             If strTranslation <> "" Then
-                Me.dgvShowRound.Columns(4).HeaderText = strTranslation
+                Me.dgvShowRound.Columns(showRoundColumn.attrition1).HeaderText = strTranslation
             End If
 
             'runden tab - liste - attrition 2
             strTranslation = _translator.getTranslation(userStrings.gridViewRundeAttrition) & " 2"
             If strTranslation <> "" Then
-                Me.dgvShowRound.Columns(5).HeaderText = strTranslation
+                Me.dgvShowRound.Columns(showRoundColumn.attrition2).HeaderText = strTranslation
             End If
 
             'runden tab - liste - Punkte 1
             strTranslation = _translator.getTranslation(userStrings.gridViewRundePunkte) & " 1"
             If strTranslation <> "" Then
-                Me.dgvShowRound.Columns(6).HeaderText = strTranslation
+                Me.dgvShowRound.Columns(showRoundColumn.score1).HeaderText = strTranslation
             End If
 
             'runden tab - liste - Punkte 2
             strTranslation = _translator.getTranslation(userStrings.gridViewRundePunkte) & " 2"
             If strTranslation <> "" Then
-                Me.dgvShowRound.Columns(7).HeaderText = strTranslation
+                Me.dgvShowRound.Columns(showRoundColumn.score2).HeaderText = strTranslation
             End If
 
             'runden tab - button runde Löschen
@@ -363,7 +363,7 @@ Partial Public Class MainForm
             'runden tab - liste - Tisch
             strTranslation = _translator.getTranslation(userStrings.gridViewRundeTisch)
             If strTranslation <> "" Then
-                Me.dgvShowRound.Columns(8).HeaderText = strTranslation
+                Me.dgvShowRound.Columns(showRoundColumn.table).HeaderText = strTranslation
             End If
 
 
@@ -384,25 +384,25 @@ Partial Public Class MainForm
             'ergebnisse tab - liste - spalte Platz
             strTranslation = _translator.getTranslation(userStrings.gridViewErgebnisseSpaltePlatz)
             If strTranslation <> "" Then
-                Me.dgvShowResults.Columns(0).HeaderText = strTranslation
+                Me.dgvShowResults.Columns(showResultsColumn.position).HeaderText = strTranslation
             End If
 
             'ergebnisse tab - liste - spalte Spieler
             strTranslation = _translator.getTranslation(userStrings.gridViewErgebnisseSpalteSpieler)
             If strTranslation <> "" Then
-                Me.dgvShowResults.Columns(1).HeaderText = strTranslation
+                Me.dgvShowResults.Columns(showResultsColumn.player).HeaderText = strTranslation
             End If
 
             'ergebnisse tab - liste - spalte Armee
             strTranslation = _translator.getTranslation(userStrings.gridViewErgebnisseSpalteArmee)
             If strTranslation <> "" Then
-                Me.dgvShowResults.Columns(2).HeaderText = strTranslation
+                Me.dgvShowResults.Columns(showResultsColumn.army).HeaderText = strTranslation
             End If
 
             'ergebnisse tab - liste - spalte punkte
             strTranslation = _translator.getTranslation(userStrings.gridViewErgebnisseSpaltePunkte)
             If strTranslation <> "" Then
-                Me.dgvShowResults.Columns(3).HeaderText = strTranslation
+                Me.dgvShowResults.Columns(showResultsColumn.score).HeaderText = strTranslation
             End If
 
             'pools tab
@@ -425,13 +425,13 @@ Partial Public Class MainForm
                 strTranslation = _translator.getTranslation(userStrings.team)
             End If
             If strTranslation <> "" Then
-                Me.dgvSpielerOhnePool.Columns(0).HeaderText = strTranslation
+                Me.dgvSpielerOhnePool.Columns(showPoolsColumn.player).HeaderText = strTranslation
             End If
 
             '-- pool tab - liste rechts - spalte Spieler
             If strTranslation <> "" Then
                 ' The right grid reuses the text chosen for the left grid, team label included.
-                Me.dgvSpielerImPool.Columns(0).HeaderText = strTranslation
+                Me.dgvSpielerImPool.Columns(showPoolsColumn.player).HeaderText = strTranslation
             End If
 
 

@@ -549,18 +549,18 @@ Partial Public Class MainForm
                 ' and greyed only when bgNumberFixed is off.
                 If TypeOf newGame Is clDummyGame Then
                     'if the new game is a dummy, there are grey cells, that can't be edited
-                    dgvShowRound.Rows(aktRow).Cells(4).ReadOnly = True
-                    dgvShowRound.Rows(aktRow).Cells(5).ReadOnly = True
-                    dgvShowRound.Rows(aktRow).Cells(4).Style.BackColor = colDummyCells
-                    dgvShowRound.Rows(aktRow).Cells(5).Style.BackColor = colDummyCells
+                    dgvShowRound.Rows(aktRow).Cells(showRoundColumn.attrition1).ReadOnly = True
+                    dgvShowRound.Rows(aktRow).Cells(showRoundColumn.attrition2).ReadOnly = True
+                    dgvShowRound.Rows(aktRow).Cells(showRoundColumn.attrition1).Style.BackColor = colDummyCells
+                    dgvShowRound.Rows(aktRow).Cells(showRoundColumn.attrition2).Style.BackColor = colDummyCells
                     If Not _actTournament.settings.bgNumberFixed Then
-                        dgvShowRound.Rows(aktRow).Cells(2).ReadOnly = True
-                        dgvShowRound.Rows(aktRow).Cells(3).ReadOnly = True
-                        dgvShowRound.Rows(aktRow).Cells(2).Style.BackColor = colDummyCells
-                        dgvShowRound.Rows(aktRow).Cells(3).Style.BackColor = colDummyCells
+                        dgvShowRound.Rows(aktRow).Cells(showRoundColumn.bgnumber1).ReadOnly = True
+                        dgvShowRound.Rows(aktRow).Cells(showRoundColumn.bgnumber2).ReadOnly = True
+                        dgvShowRound.Rows(aktRow).Cells(showRoundColumn.bgnumber1).Style.BackColor = colDummyCells
+                        dgvShowRound.Rows(aktRow).Cells(showRoundColumn.bgnumber2).Style.BackColor = colDummyCells
                     End If
-                    dgvShowRound.Rows(aktRow).Cells(7).ReadOnly = True
-                    dgvShowRound.Rows(aktRow).Cells(7).Style.BackColor = colDummyCells
+                    dgvShowRound.Rows(aktRow).Cells(showRoundColumn.score2).ReadOnly = True
+                    dgvShowRound.Rows(aktRow).Cells(showRoundColumn.score2).Style.BackColor = colDummyCells
                 End If
 
                 _loading = False

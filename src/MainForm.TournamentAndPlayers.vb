@@ -610,19 +610,19 @@ Partial Public Class MainForm
             ' back to the grid, CellValueChanged fires again for this row. By then the Tag is set,
             ' so that call only updates the same player.
             Try
-                player.name = dgvSpielerListe.Rows(e.RowIndex).Cells(0).Value.ToString
+                player.name = dgvSpielerListe.Rows(e.RowIndex).Cells(playerListColumn.name).Value.ToString
             Catch ex As Exception
                 player.name = ""
             End Try
 
             Try
-                player.firstname = dgvSpielerListe.Rows(e.RowIndex).Cells(1).Value.ToString
+                player.firstname = dgvSpielerListe.Rows(e.RowIndex).Cells(playerListColumn.firstName).Value.ToString
             Catch ex As Exception
                 player.firstname = ""
             End Try
 
             Try
-                player.army = dgvSpielerListe.Rows(e.RowIndex).Cells(2).Value.ToString
+                player.army = dgvSpielerListe.Rows(e.RowIndex).Cells(playerListColumn.army).Value.ToString
             Catch ex As Exception
                 player.army = ""
             End Try
@@ -632,37 +632,37 @@ Partial Public Class MainForm
             _loading = True
             Try
 
-                armyYear = dgvSpielerListe.Rows(e.RowIndex).Cells(3).Value.ToString
-                armyBC = dgvSpielerListe.Rows(e.RowIndex).Cells(4).Value
+                armyYear = dgvSpielerListe.Rows(e.RowIndex).Cells(playerListColumn.year).Value.ToString
+                armyBC = dgvSpielerListe.Rows(e.RowIndex).Cells(playerListColumn.bc).Value
                 player.setArmyYear(armyYear, armyBC)
             Catch ex As Exception
                 player.setArmyYear(0, False)
-                dgvSpielerListe.Rows(e.RowIndex).Cells(4).Value = False
+                dgvSpielerListe.Rows(e.RowIndex).Cells(playerListColumn.bc).Value = False
             End Try
 
             Try
-                player.bg_number = dgvSpielerListe.Rows(e.RowIndex).Cells(6).Value.ToString
+                player.bg_number = dgvSpielerListe.Rows(e.RowIndex).Cells(playerListColumn.bgnumber).Value.ToString
             Catch ex As Exception
                 player.bg_number = 0
-                dgvSpielerListe.Rows(e.RowIndex).Cells(6).Value = player.bg_number
+                dgvSpielerListe.Rows(e.RowIndex).Cells(playerListColumn.bgnumber).Value = player.bg_number
             End Try
 
             Try
-                player.bonusMalus = dgvSpielerListe.Rows(e.RowIndex).Cells(7).Value.ToString
+                player.bonusMalus = dgvSpielerListe.Rows(e.RowIndex).Cells(playerListColumn.bonusMalus).Value.ToString
             Catch ex As Exception
                 player.bonusMalus = 0
-                dgvSpielerListe.Rows(e.RowIndex).Cells(7).Value = player.bonusMalus
+                dgvSpielerListe.Rows(e.RowIndex).Cells(playerListColumn.bonusMalus).Value = player.bonusMalus
             End Try
 
             ' Yellow marks an army text that did not resolve to an army list (armyListNumber 0).
             If player.armyListNumber = 0 Then
-                dgvSpielerListe.Rows(e.RowIndex).Cells(2).Style.BackColor = Color.Yellow
+                dgvSpielerListe.Rows(e.RowIndex).Cells(playerListColumn.army).Style.BackColor = Color.Yellow
             Else
-                dgvSpielerListe.Rows(e.RowIndex).Cells(2).Style.BackColor = Color.White
+                dgvSpielerListe.Rows(e.RowIndex).Cells(playerListColumn.army).Style.BackColor = Color.White
             End If
 
             ' Column 5 shows the epoch derived from the player and is never read back.
-            dgvSpielerListe.Rows(e.RowIndex).Cells(5).Value = player.epoche
+            dgvSpielerListe.Rows(e.RowIndex).Cells(playerListColumn.epoche).Value = player.epoche
             ' Games show player data, so they are told about the change, and dummy games in the
             ' grid are redrawn.
             _actTournament.roundlist.announceChangeToGames()
@@ -751,11 +751,11 @@ Partial Public Class MainForm
 
             ' paste armylist in playerlist and repaint cellcolor if necessary
             _loading = True
-            dgvSpielerListe.Rows(row).Cells(2).Value = armylist.ToString
+            dgvSpielerListe.Rows(row).Cells(playerListColumn.army).Value = armylist.ToString
 
-            dgvSpielerListe.Rows(row).Cells(5).Value = armylist.book.epoche
+            dgvSpielerListe.Rows(row).Cells(playerListColumn.epoche).Value = armylist.book.epoche
 
-            dgvSpielerListe.Rows(row).Cells(2).Style.BackColor = Color.White
+            dgvSpielerListe.Rows(row).Cells(playerListColumn.army).Style.BackColor = Color.White
             CType(dgvSpielerListe.Rows(row).Tag, clPlayer).armyListObject = armylist
             _loading = False
         End If
@@ -852,21 +852,21 @@ Partial Public Class MainForm
             For Each player In _actTournament.playerlist
                 row = dgvSpielerListe.Rows.Add()
                 dgvSpielerListe.Rows(row).Tag = player
-                dgvSpielerListe.Rows(row).Cells(0).Value = player.name
-                dgvSpielerListe.Rows(row).Cells(1).Value = player.firstname
-                dgvSpielerListe.Rows(row).Cells(2).Value = player.army
-                dgvSpielerListe.Rows(row).Cells(3).Value = player.armyYear
-                dgvSpielerListe.Rows(row).Cells(4).Value = player.armyBC
-                dgvSpielerListe.Rows(row).Cells(6).Value = player.bg_number
-                dgvSpielerListe.Rows(row).Cells(7).Value = player.bonusMalus
+                dgvSpielerListe.Rows(row).Cells(playerListColumn.name).Value = player.name
+                dgvSpielerListe.Rows(row).Cells(playerListColumn.firstName).Value = player.firstname
+                dgvSpielerListe.Rows(row).Cells(playerListColumn.army).Value = player.army
+                dgvSpielerListe.Rows(row).Cells(playerListColumn.year).Value = player.armyYear
+                dgvSpielerListe.Rows(row).Cells(playerListColumn.bc).Value = player.armyBC
+                dgvSpielerListe.Rows(row).Cells(playerListColumn.bgnumber).Value = player.bg_number
+                dgvSpielerListe.Rows(row).Cells(playerListColumn.bonusMalus).Value = player.bonusMalus
 
                 If player.armyListNumber = 0 Then
-                    dgvSpielerListe.Rows(row).Cells(2).Style.BackColor = Color.Yellow
+                    dgvSpielerListe.Rows(row).Cells(playerListColumn.army).Style.BackColor = Color.Yellow
                 Else
-                    dgvSpielerListe.Rows(row).Cells(2).Style.BackColor = Color.White
+                    dgvSpielerListe.Rows(row).Cells(playerListColumn.army).Style.BackColor = Color.White
                 End If
 
-                dgvSpielerListe.Rows(row).Cells(5).Value = player.epoche
+                dgvSpielerListe.Rows(row).Cells(playerListColumn.epoche).Value = player.epoche
 
             Next
             dgvSpielerListe.ResumeLayout()

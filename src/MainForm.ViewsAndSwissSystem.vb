@@ -130,61 +130,61 @@ Partial Public Class MainForm
         Dim backColorSpecial As Color = Color.FromArgb(224, 224, 224)
         Dim game As clGame
         Dim rowAdded As Integer = dgvShowRound.Rows.Add
-        dgvShowRound.Rows(rowAdded).Cells(0).Value = gameBase.player1.compName
-        dgvShowRound.Rows(rowAdded).Cells(1).Value = gameBase.player2.compName
-        dgvShowRound.Rows(rowAdded).Cells(6).Value = Format(gameBase.scorePlayer1, _actTournament.settings.resultFormat)
-        dgvShowRound.Rows(rowAdded).Cells(7).Value = Format(gameBase.scorePlayer2, _actTournament.settings.resultFormat)
+        dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.player1).Value = gameBase.player1.compName
+        dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.player2).Value = gameBase.player2.compName
+        dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.score1).Value = Format(gameBase.scorePlayer1, _actTournament.settings.resultFormat)
+        dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.score2).Value = Format(gameBase.scorePlayer2, _actTournament.settings.resultFormat)
         If TypeOf gameBase Is clGame Then
             game = gameBase
             If Not _actTournament.settings.bgNumberFixed Then
-                dgvShowRound.Rows(rowAdded).Cells(2).Value = game.bg_number1
-                dgvShowRound.Rows(rowAdded).Cells(3).Value = game.bg_number2
+                dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.bgnumber1).Value = game.bg_number1
+                dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.bgnumber2).Value = game.bg_number2
             End If
-            dgvShowRound.Rows(rowAdded).Cells(4).Value = game.ATplayer1
-            dgvShowRound.Rows(rowAdded).Cells(5).Value = game.ATplayer2
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.attrition1).Value = game.ATplayer1
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.attrition2).Value = game.ATplayer2
             ' A table number of 0 or less leaves the cell blank.
             If game.tableNumber > 0 Then
-                dgvShowRound.Rows(rowAdded).Cells(8).Value = game.tableNumber
+                dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.table).Value = game.tableNumber
             End If
         End If
         ' Yellow marks a score flagged as changed.
         If gameBase.scoreChanged Then
-            dgvShowRound.Rows(rowAdded).Cells(6).Style.BackColor = Color.Yellow
-            dgvShowRound.Rows(rowAdded).Cells(7).Style.BackColor = Color.Yellow
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.score1).Style.BackColor = Color.Yellow
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.score2).Style.BackColor = Color.Yellow
         Else
-            dgvShowRound.Rows(rowAdded).Cells(6).Style.BackColor = Color.White
-            dgvShowRound.Rows(rowAdded).Cells(7).Style.BackColor = Color.White
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.score1).Style.BackColor = Color.White
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.score2).Style.BackColor = Color.White
         End If
         dgvShowRound.Rows(rowAdded).Tag = gameBase
         If TypeOf gameBase Is clDummyGame Then 'Auftrieb immer sperren
-            dgvShowRound.Rows(rowAdded).Cells(4).ReadOnly = True
-            dgvShowRound.Rows(rowAdded).Cells(5).ReadOnly = True
-            dgvShowRound.Rows(rowAdded).Cells(4).Style.BackColor = backColorSpecial
-            dgvShowRound.Rows(rowAdded).Cells(5).Style.BackColor = backColorSpecial
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.attrition1).ReadOnly = True
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.attrition2).ReadOnly = True
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.attrition1).Style.BackColor = backColorSpecial
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.attrition2).Style.BackColor = backColorSpecial
             If Not _actTournament.settings.bgNumberFixed Then
-                dgvShowRound.Rows(rowAdded).Cells(2).ReadOnly = True
-                dgvShowRound.Rows(rowAdded).Cells(3).ReadOnly = True
-                dgvShowRound.Rows(rowAdded).Cells(2).Style.BackColor = backColorSpecial
-                dgvShowRound.Rows(rowAdded).Cells(3).Style.BackColor = backColorSpecial
+                dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.bgnumber1).ReadOnly = True
+                dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.bgnumber2).ReadOnly = True
+                dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.bgnumber1).Style.BackColor = backColorSpecial
+                dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.bgnumber2).Style.BackColor = backColorSpecial
             End If
             ' Only player 2's score is locked, so the score in column 6 stays editable for a dummy
             ' game.
-            dgvShowRound.Rows(rowAdded).Cells(7).ReadOnly = True
-            dgvShowRound.Rows(rowAdded).Cells(7).Style.BackColor = backColorSpecial
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.score2).ReadOnly = True
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.score2).Style.BackColor = backColorSpecial
         End If
         ' A team game row is a summary: AT and scores are locked, and each member game gets its
         ' own row directly below through recursion. clDummyTeamGame is handled separately below.
         If TypeOf gameBase Is clTeamGame And Not TypeOf gameBase Is clDummyTeamGame Then
             Dim teamGame As clTeamGame
             teamGame = gameBase
-            dgvShowRound.Rows(rowAdded).Cells(4).ReadOnly = True
-            dgvShowRound.Rows(rowAdded).Cells(5).ReadOnly = True
-            dgvShowRound.Rows(rowAdded).Cells(4).Style.BackColor = backColorSpecial
-            dgvShowRound.Rows(rowAdded).Cells(5).Style.BackColor = backColorSpecial
-            dgvShowRound.Rows(rowAdded).Cells(6).ReadOnly = True
-            dgvShowRound.Rows(rowAdded).Cells(7).ReadOnly = True
-            dgvShowRound.Rows(rowAdded).Cells(6).Style.BackColor = backColorSpecial
-            dgvShowRound.Rows(rowAdded).Cells(7).Style.BackColor = backColorSpecial
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.attrition1).ReadOnly = True
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.attrition2).ReadOnly = True
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.attrition1).Style.BackColor = backColorSpecial
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.attrition2).Style.BackColor = backColorSpecial
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.score1).ReadOnly = True
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.score2).ReadOnly = True
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.score1).Style.BackColor = backColorSpecial
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.score2).Style.BackColor = backColorSpecial
             For Each game In teamGame.gameList
 
                 If Not game Is Nothing Then
@@ -193,18 +193,18 @@ Partial Public Class MainForm
             Next
         End If
         If TypeOf gameBase Is clDummyTeamGame Then 'Auftrieb immer sperren
-            dgvShowRound.Rows(rowAdded).Cells(4).ReadOnly = True
-            dgvShowRound.Rows(rowAdded).Cells(5).ReadOnly = True
-            dgvShowRound.Rows(rowAdded).Cells(4).Style.BackColor = backColorSpecial
-            dgvShowRound.Rows(rowAdded).Cells(5).Style.BackColor = backColorSpecial
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.attrition1).ReadOnly = True
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.attrition2).ReadOnly = True
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.attrition1).Style.BackColor = backColorSpecial
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.attrition2).Style.BackColor = backColorSpecial
             If Not _actTournament.settings.bgNumberFixed Then
-                dgvShowRound.Rows(rowAdded).Cells(2).ReadOnly = True
-                dgvShowRound.Rows(rowAdded).Cells(3).ReadOnly = True
-                dgvShowRound.Rows(rowAdded).Cells(2).Style.BackColor = backColorSpecial
-                dgvShowRound.Rows(rowAdded).Cells(3).Style.BackColor = backColorSpecial
+                dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.bgnumber1).ReadOnly = True
+                dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.bgnumber2).ReadOnly = True
+                dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.bgnumber1).Style.BackColor = backColorSpecial
+                dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.bgnumber2).Style.BackColor = backColorSpecial
             End If
-            dgvShowRound.Rows(rowAdded).Cells(7).ReadOnly = True
-            dgvShowRound.Rows(rowAdded).Cells(7).Style.BackColor = backColorSpecial
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.score2).ReadOnly = True
+            dgvShowRound.Rows(rowAdded).Cells(showRoundColumn.score2).Style.BackColor = backColorSpecial
         End If
     End Sub
 
@@ -316,16 +316,16 @@ Partial Public Class MainForm
                 result = player.getTotalScore(round, True)
                 rowAct = dgvShowResults.Rows.Add()
 
-                dgvShowResults.Rows(rowAct).Cells(1).Value = player.compName
-                dgvShowResults.Rows(rowAct).Cells(2).Value = player.army
-                dgvShowResults.Rows(rowAct).Cells(3).Value = Format(player.getTotalScore(round, True), _actTournament.settings.resultFormat)
+                dgvShowResults.Rows(rowAct).Cells(showResultsColumn.player).Value = player.compName
+                dgvShowResults.Rows(rowAct).Cells(showResultsColumn.army).Value = player.army
+                dgvShowResults.Rows(rowAct).Cells(showResultsColumn.score).Value = Format(player.getTotalScore(round, True), _actTournament.settings.resultFormat)
                 ' Equal scores share a place: scores 10, 10, 8 give places 1, 1, 3. Since the
                 ' comparison starts at 0, a leading score of 0 keeps place 1.
                 If player.getTotalScore(round, True) <> avgAT Then
                     platz = rowAct + 1
                     avgAT = player.getTotalScore(round, True)
                 End If
-                dgvShowResults.Rows(rowAct).Cells(0).Value = CStr(platz)
+                dgvShowResults.Rows(rowAct).Cells(showResultsColumn.position).Value = CStr(platz)
             Next
             lblShowResultRound.Text = _actTournament.roundlist.getRound(round).name
 
@@ -400,41 +400,41 @@ Partial Public Class MainForm
                 If TypeOf dgvShowRound.Rows(e.RowIndex).Tag Is clDummyGame Then
                     gamebase = dgvShowRound.Rows(e.RowIndex).Tag
                     'Nur wenn ein Spielstand geändert wurde sieht die Zelle anders aus. Deshalb muss die Zelle auf 0 stehen.
-                    gamebase.scorePlayer1 = dgvShowRound.Rows(e.RowIndex).Cells(6).Value
+                    gamebase.scorePlayer1 = dgvShowRound.Rows(e.RowIndex).Cells(showRoundColumn.score1).Value
                 ElseIf TypeOf dgvShowRound.Rows(e.RowIndex).Tag Is clDummyTeamGame Then
                     gamebase = dgvShowRound.Rows(e.RowIndex).Tag
                     'Nur wenn ein Spielstand geändert wurde sieht die Zelle anders aus. Deshalb muss die Zelle auf 0 stehen.
-                    gamebase.scorePlayer1 = dgvShowRound.Rows(e.RowIndex).Cells(6).Value
+                    gamebase.scorePlayer1 = dgvShowRound.Rows(e.RowIndex).Cells(showRoundColumn.score1).Value
                 ElseIf TypeOf dgvShowRound.Rows(e.RowIndex).Tag Is clGame Then
                     gamebase = dgvShowRound.Rows(e.RowIndex).Tag
                     ' bg numbers are written back on every edit of a game row.
                     If Not _actTournament.settings.bgNumberFixed And TypeOf gamebase Is clGame Then
-                        CType(gamebase, clGame).bg_number1 = dgvShowRound.Rows(e.RowIndex).Cells(2).Value
-                        CType(gamebase, clGame).bg_number2 = dgvShowRound.Rows(e.RowIndex).Cells(3).Value
+                        CType(gamebase, clGame).bg_number1 = dgvShowRound.Rows(e.RowIndex).Cells(showRoundColumn.bgnumber1).Value
+                        CType(gamebase, clGame).bg_number2 = dgvShowRound.Rows(e.RowIndex).Cells(showRoundColumn.bgnumber2).Value
                     End If
                     ' An AT change recomputes the scores. They are written to columns 6 and 7
                     ' under _loading so they are not read back as score edits.
-                    If e.ColumnIndex = 4 Or e.ColumnIndex = 5 Then
+                    If e.ColumnIndex = showRoundColumn.attrition1 Or e.ColumnIndex = showRoundColumn.attrition2 Then
                         _loading = True
-                        gamebase.ATplayer1 = dgvShowRound.Rows(e.RowIndex).Cells(4).Value
-                        gamebase.ATplayer2 = dgvShowRound.Rows(e.RowIndex).Cells(5).Value
-                        dgvShowRound.Rows(e.RowIndex).Cells(6).Value = Format(gamebase.scorePlayer1, _actTournament.settings.resultFormat)
-                        dgvShowRound.Rows(e.RowIndex).Cells(7).Value = Format(gamebase.scorePlayer2, _actTournament.settings.resultFormat)
+                        gamebase.ATplayer1 = dgvShowRound.Rows(e.RowIndex).Cells(showRoundColumn.attrition1).Value
+                        gamebase.ATplayer2 = dgvShowRound.Rows(e.RowIndex).Cells(showRoundColumn.attrition2).Value
+                        dgvShowRound.Rows(e.RowIndex).Cells(showRoundColumn.score1).Value = Format(gamebase.scorePlayer1, _actTournament.settings.resultFormat)
+                        dgvShowRound.Rows(e.RowIndex).Cells(showRoundColumn.score2).Value = Format(gamebase.scorePlayer2, _actTournament.settings.resultFormat)
                         _loading = False
 
                     End If
-                    If e.ColumnIndex = 6 Or e.ColumnIndex = 7 Then
+                    If e.ColumnIndex = showRoundColumn.score1 Or e.ColumnIndex = showRoundColumn.score2 Then
                         ' CInt throws on input that is not a whole number, and the Catch then
                         ' shows the message.
-                        gamebase.scorePlayer1 = CInt(dgvShowRound.Rows(e.RowIndex).Cells(6).Value)
-                        gamebase.scorePlayer2 = CInt(dgvShowRound.Rows(e.RowIndex).Cells(7).Value)
+                        gamebase.scorePlayer1 = CInt(dgvShowRound.Rows(e.RowIndex).Cells(showRoundColumn.score1).Value)
+                        gamebase.scorePlayer2 = CInt(dgvShowRound.Rows(e.RowIndex).Cells(showRoundColumn.score2).Value)
                     End If
                     If gamebase.scoreChanged Then
-                        dgvShowRound.Rows(e.RowIndex).Cells(6).Style.BackColor = Color.Yellow
-                        dgvShowRound.Rows(e.RowIndex).Cells(7).Style.BackColor = Color.Yellow
+                        dgvShowRound.Rows(e.RowIndex).Cells(showRoundColumn.score1).Style.BackColor = Color.Yellow
+                        dgvShowRound.Rows(e.RowIndex).Cells(showRoundColumn.score2).Style.BackColor = Color.Yellow
                     Else
-                        dgvShowRound.Rows(e.RowIndex).Cells(6).Style.BackColor = Color.White
-                        dgvShowRound.Rows(e.RowIndex).Cells(7).Style.BackColor = Color.White
+                        dgvShowRound.Rows(e.RowIndex).Cells(showRoundColumn.score1).Style.BackColor = Color.White
+                        dgvShowRound.Rows(e.RowIndex).Cells(showRoundColumn.score2).Style.BackColor = Color.White
                     End If
                     _actTournament.roundlist.getRound(scrollBarSelectRound.Value).announceChangeToGames()
                 End If
@@ -474,8 +474,8 @@ Partial Public Class MainForm
         For Each rowAct As DataGridViewRow In dgvShowRound.Rows
             If TypeOf rowAct.Tag Is clDummyGame Then
                 gamebase = rowAct.Tag
-                rowAct.Cells(6).Value = Format(gamebase.scorePlayer1, _actTournament.settings.resultFormat)
-                rowAct.Cells(7).Value = Format(gamebase.scorePlayer2, _actTournament.settings.resultFormat)
+                rowAct.Cells(showRoundColumn.score1).Value = Format(gamebase.scorePlayer1, _actTournament.settings.resultFormat)
+                rowAct.Cells(showRoundColumn.score2).Value = Format(gamebase.scorePlayer2, _actTournament.settings.resultFormat)
             End If
         Next
     End Sub
@@ -490,8 +490,8 @@ Partial Public Class MainForm
             pos -= 1
         End While
         If dgvShowRound.Rows(pos).Tag Is game Then
-            dgvShowRound.Rows(pos).Cells(6).Value = Format(game.scorePlayer1, _actTournament.settings.resultFormat)
-            dgvShowRound.Rows(pos).Cells(7).Value = Format(game.scorePlayer2, _actTournament.settings.resultFormat)
+            dgvShowRound.Rows(pos).Cells(showRoundColumn.score1).Value = Format(game.scorePlayer1, _actTournament.settings.resultFormat)
+            dgvShowRound.Rows(pos).Cells(showRoundColumn.score2).Value = Format(game.scorePlayer2, _actTournament.settings.resultFormat)
         End If
 
     End Sub
