@@ -1,5 +1,4 @@
 Imports System
-Imports Turnierverwaltung_OBREREX.clConst
 
 
 Partial Public Class MainForm

@@ -399,7 +399,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub HistorischToolStripMenuItemFill_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FuellenHistorischToolStripMenuItem.Click
+    Private Sub FuellenHistorischToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FuellenHistorischToolStripMenuItem.Click
         Dim round As clRoundGameContainer
         Dim actPool As ArrayList
         round = _actTournament.roundlist.getRound(scrollBarSelectRound.Value)
@@ -413,7 +413,7 @@ Partial Public Class MainForm
         allowEditRound(False, True)
     End Sub
 
-    Private Sub HistorischMitPoolToolStripMenuItemFill_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FuellenHistorischMitPoolToolStripMenuItem.Click
+    Private Sub FuellenHistorischMitPoolToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FuellenHistorischMitPoolToolStripMenuItem.Click
         Dim round As clRoundGameContainer
         Dim actPool As ArrayList
 
@@ -438,7 +438,7 @@ Partial Public Class MainForm
     End Sub
 
     '----------------------------------------- Tournament Management -------------------------------------
-    Private Sub FensterToolStripMenuItem_DropDownItemClicked(sender As System.Object, e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles TurnierToolStripMenuItem.DropDownItemClicked
+    Private Sub TurnierToolStripMenuItem_DropDownItemClicked(sender As System.Object, e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles TurnierToolStripMenuItem.DropDownItemClicked
         ' Menu items that carry no tournament are ignored.
         If TypeOf e.ClickedItem.Tag Is clTournament Then
             _actTournament = DirectCast(e.ClickedItem.Tag, clTournament)

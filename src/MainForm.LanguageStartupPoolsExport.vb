@@ -2,8 +2,6 @@ Imports System.IO
 Imports System.Xml
 
 
-Imports System.Globalization.CultureInfo
-
 
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
@@ -487,7 +485,7 @@ Partial Public Class MainForm
             ' This runs while _loading is still True.
             Me.initCbxSelectPeriod()
 
-            ' On the first call from Form1_Load the selector does not exist yet. It also stays
+            ' On the first call from MainForm_Load the selector does not exist yet. It also stays
             ' Nothing when the army list file failed to load.
             If Not Me._armyListSelector Is Nothing Then
                 _armyListSelector.translate()
@@ -497,7 +495,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim formState As Integer
         If Not Me._actTournament Is Nothing Then
             If Me._actTournament.dirty = True Then
@@ -511,7 +509,7 @@ Partial Public Class MainForm
         End If
 
         ' Only 0 (normal) and 2 (maximized) are written. A minimized window is stored as 0,
-        ' although Form1_Load also reads 1 as minimized.
+        ' although MainForm_Load also reads 1 as minimized.
         formState = 0
         If Me.WindowState = FormWindowState.Maximized Then
             formState = 2
@@ -539,7 +537,7 @@ Partial Public Class MainForm
 
     Private Sub chooseLanguage()
         _translator.chooseLanguage(False)
-        ' Storing the language lets Form1_Load skip the language chooser on the next start.
+        ' Storing the language lets MainForm_Load skip the language chooser on the next start.
         _appSettings.language = _translator.language
         Me.translateGui()
     End Sub
@@ -556,7 +554,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim curFile As String
 

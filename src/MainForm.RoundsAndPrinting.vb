@@ -8,7 +8,7 @@ Partial Public Class MainForm
     ''' Fills the round shown on the scroll bar with Swiss pairings, using only players who have no
     ''' game in that round yet.
     ''' </summary>
-    Private Sub SchweizerSystemToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FuellenSchweizerSystemToolStripMenuItem.Click
+    Private Sub FuellenSchweizerSystemToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FuellenSchweizerSystemToolStripMenuItem.Click
         'fuellen vom System Schweitzer System
         Dim round As clRoundGameContainer
         Dim playerList As ArrayList
@@ -25,7 +25,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub SchweizerSystemMitPoolToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FuellenSchweizerSystemMitPoolToolStripMenuItem.Click
+    Private Sub FuellenSchweizerSystemMitPoolToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FuellenSchweizerSystemMitPoolToolStripMenuItem.Click
         'fuellen vom System Schweitzer System mit Pool
         Dim round As clRoundGameContainer
         Dim playerList As ArrayList
@@ -155,7 +155,7 @@ Partial Public Class MainForm
     ''' The round is created first so that it has a number. If pairing fails, it is deleted again so
     ''' no empty round is left behind.
     ''' </summary>
-    Private Sub ZufälligMitPoolToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZufaelligMitPoolToolStripMenuItem.Click
+    Private Sub ZufaelligMitPoolToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZufaelligMitPoolToolStripMenuItem.Click
         Dim round As clRoundGameContainer
         'creation of round:
 
@@ -170,7 +170,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub ZufälligMitPoolToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FuellenZufaelligMitPoolToolStripMenuItem.Click
+    Private Sub FuellenZufaelligMitPoolToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FuellenZufaelligMitPoolToolStripMenuItem.Click
         Dim round As clRoundGameContainer
         Dim notplayedList As ArrayList
         'creation of round:
@@ -473,7 +473,7 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Creates an empty round and opens it for manual editing without redrawing it first.
     ''' </summary>
-    Private Sub ManuelToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManuellToolStripMenuItem.Click
+    Private Sub ManuellToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManuellToolStripMenuItem.Click
         _actTournament.roundlist.createNewRound()
         addRound()
         allowEditRound(True, False)

@@ -97,9 +97,9 @@ Partial Public Class MainForm
                 .WriteStartDocument(True)
                 .WriteStartElement("OBREREX-Turnier")
                 .WriteStartAttribute("Version")
-                ' The loader converts anything below 2. Raising this number means adding a
+                ' The loader converts anything below docVersion. Raising it means adding a
                 ' matching conversion step in convertDocVersion.
-                .WriteValue(2) ' Document-Format-Version
+                .WriteValue(docVersion) ' Document-Format-Version
                 .WriteEndAttribute()
 
                 .WriteStartElement("Turniername")
@@ -209,7 +209,6 @@ Partial Public Class MainForm
             adoptGui2Settings()
 
             lblTournamentName.Text = _actTournament.tournamentName
-            _actTournament.tournamentName = _actTournament.tournamentName
 
             If _translator IsNot Nothing Then
                 Me.Text = _translator.getTranslation(userStrings.appTitel) + " " + _actTournament.tournamentName
@@ -281,7 +280,7 @@ Partial Public Class MainForm
         Dim elem As XmlNode
         Dim errormsg As String = ""
         Dim xmldoc As XmlDocument
-        Dim lastSettings As clTournament = _actTournament
+        Dim previousTournament As clTournament = _actTournament
         Dim team As clTeam
         Dim roundGameContainer As clRoundGameContainer
         Dim node As XmlElement
@@ -312,9 +311,9 @@ Partial Public Class MainForm
             elem = elemList.Item(0)
             elem = elem.Attributes("Version")
             If elem IsNot Nothing Then version = XmlConvert.ToInt32(elem.Value)
-            ' A file without a Version attribute counts as version 0. Anything below 2 is
+            ' A file without a Version attribute counts as version 0. Anything below docVersion is
             ' rewritten in memory before parsing, and the file on disk is left unchanged.
-            If version < 2 Then
+            If version < docVersion Then
                 convertDocVersion(xmldoc, version)
             End If
 
@@ -539,7 +538,7 @@ Partial Public Class MainForm
 
         Catch ex As Exception
             _tournamentList.Remove(_actTournament)
-            _actTournament = lastSettings
+            _actTournament = previousTournament
             showTournament()
             If _translator IsNot Nothing Then errormsg = _translator.getTranslation(userStrings.messageErrorWhileLoading)
             If errormsg = "" Then errormsg = "Fehler beim Laden der Datei."

@@ -1,7 +1,7 @@
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-#Region "Teenvermengung"
+#Region "Teamverwaltung"
 
     Private Sub showTeamVerwaltung()
         ' The clones keep the sort below from reordering the tournament's own lists.
@@ -300,9 +300,8 @@ Partial Public Class MainForm
     End Function
 
     Private Sub showResultRound(ByVal round As Integer)
-        Dim rowAct, points, platz As Integer
-        Dim avgAT, result As Double
-        Dim translation As String = ""
+        Dim rowAct, platz As Integer
+        Dim lastPoints As Double
         Dim c As IComparer = New clPlayerComparerSpecificRound(round)
         Dim player As clPlayerBase
         Dim result_list As ArrayList
@@ -311,9 +310,8 @@ Partial Public Class MainForm
         result_list = generateResultRoundList()
         If _actTournament.roundlist.roundCount > 0 Then
             result_list.Sort(c)
-            platz = 1 : points = 0 : avgAT = 0
+            platz = 1 : lastPoints = 0
             For Each player In result_list
-                result = player.getTotalScore(round, True)
                 rowAct = dgvShowResults.Rows.Add()
 
                 dgvShowResults.Rows(rowAct).Cells(showResultsColumn.player).Value = player.compName
@@ -321,9 +319,9 @@ Partial Public Class MainForm
                 dgvShowResults.Rows(rowAct).Cells(showResultsColumn.score).Value = Format(player.getTotalScore(round, True), _actTournament.settings.resultFormat)
                 ' Equal scores share a place: scores 10, 10, 8 give places 1, 1, 3. Since the
                 ' comparison starts at 0, a leading score of 0 keeps place 1.
-                If player.getTotalScore(round, True) <> avgAT Then
+                If player.getTotalScore(round, True) <> lastPoints Then
                     platz = rowAct + 1
-                    avgAT = player.getTotalScore(round, True)
+                    lastPoints = player.getTotalScore(round, True)
                 End If
                 dgvShowResults.Rows(rowAct).Cells(showResultsColumn.position).Value = CStr(platz)
             Next
@@ -364,7 +362,7 @@ Partial Public Class MainForm
         Return result
     End Function
 
-    Private Sub NeuzufälligToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NeuzufaelligToolStripMenuItem.Click
+    Private Sub NeuzufaelligToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NeuzufaelligToolStripMenuItem.Click
         'EventHandler wird zum Partial Form hinzugefügt
         Dim roundact As clRoundGameContainer = _actTournament.roundlist.createNewRound
         If createRoundRandom(_actTournament.generalPlayerList, roundact, False) Then
@@ -374,7 +372,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub ZufälligToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FuellenZufaelligToolStripMenuItem.Click
+    Private Sub FuellenZufaelligToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FuellenZufaelligToolStripMenuItem.Click
         'EventHandler wird zum Partial Form hinzugefügt
         Dim roundact As clRoundGameContainer = _actTournament.roundlist.getRound(scrollBarSelectRound.Value)
         Dim playerList As ArrayList

@@ -17,7 +17,7 @@ Public Class clPrintHandler
     Private printFontPageNumber As New Font("Arial", 8, FontStyle.Regular)
 
     Private _tournamentName As String = ""
-    Private _maxXpos As Integer = 0
+    Private _maxYpos As Integer = 0
     Private _translator As clTranslator
     Private _settings As clTournamentSettingsContainer
     Private _errorMessage As String = "Fehler beim Drucken"
@@ -68,7 +68,7 @@ Public Class clPrintHandler
         printDG.ShowDialog()
     End Sub
 
-    Private Function getPrinterSettings() As Boolean
+    Private Sub getPrinterSettings()
         If printDG Is Nothing Then
             printDG = New PrintDialog
             ' On cancel printDG goes back to Nothing. The caller then skips printing, and the next
@@ -77,7 +77,7 @@ Public Class clPrintHandler
                 printDG = Nothing
             End If
         End If
-    End Function
+    End Sub
 
     Public Property tournamentName() As String
         Get
@@ -195,13 +195,12 @@ Public Class clPrintHandler
         ' rule.
         ev.Graphics.DrawString(_pageNum, printFontPageNumber, Brushes.Black, xPosPageNumber, yPosEnd - printFontPageNumber.Height, New StringFormat)
 
-        '_maxXpos ist DIE Zeile ab der nicht mehr gedruckt werden soll.
-        _maxXpos = yPosEnd - 2 - printFontPageNumber.Height * 2 - printFontNormal.Height * 2
+        '_maxYpos ist DIE Zeile ab der nicht mehr gedruckt werden soll.
+        _maxYpos = yPosEnd - 2 - printFontPageNumber.Height * 2 - printFontNormal.Height * 2
 
 
-        ' Before returning, _maxXpos is set; despite its name it holds a y value. It is the last
-        ' start line for a row: the bottom margin minus the rule, two page-number heights and two
-        ' normal lines. A row is checked before it is drawn, so those two lines hold a row that
+        ' Before returning, _maxYpos is set. It is the last start line for a row: the bottom margin
+        ' minus the rule, two page-number heights and two normal lines. A row is checked before it is drawn, so those two lines hold a row that
         ' starts just above the limit.
         Return yPosStart
 
@@ -237,7 +236,7 @@ Public Class clPrintHandler
         yPosStart = generatePageFrame(resultheadline, "", ev)
 
         'Anfang der eigentlichen Daten
-        While yPosStart < _maxXpos And _playerList.Count > 0
+        While yPosStart < _maxYpos And _playerList.Count > 0
 
 
             ' The head of the list is printed and removed, so the list that remains is exactly
@@ -294,7 +293,7 @@ Public Class clPrintHandler
         yPosStart = generatePageFrame(resultheadline, "", ev)
 
         'Anfang der eigentlichen Daten
-        While yPosStart < _maxXpos And _playerList.Count > 0
+        While yPosStart < _maxYpos And _playerList.Count > 0
             'Spieler und Team auf dem Array, es wird aber zuerst das Team und dann die Spieler geprintet 
             'Deshalb der Typumwandlung und die Reihenfolge der IF-Abfragen. 
             If TypeOf _playerList(0) Is clPlayer Then
@@ -454,7 +453,7 @@ Public Class clPrintHandler
         yPosStart = yPosStart + printFontSubHeader.Height * 2
 
         'Anfang der eigentlichen Daten
-        While yPosStart < _maxXpos And _gameList.Count > 0
+        While yPosStart < _maxYpos And _gameList.Count > 0
             ' Single games, team games and dummy games share one list, so each entry is tested by
             ' type.
             actNumber = _gameList(0)
@@ -620,7 +619,7 @@ Public Class clPrintHandler
         yPosStart = yPosStart + printFontSubHeader.Height * 2
 
         'Anfang der eigentlichen Daten
-        While yPosStart < _maxXpos And _gameList.Count > 0
+        While yPosStart < _maxYpos And _gameList.Count > 0
 
             If TypeOf _gameList(0) Is clGame Then
                 ' Team games are replaced by their single games below, so a single game can reach
@@ -832,7 +831,7 @@ Public Class clPrintHandler
         yPosStart = yPosStart + printFontSubHeader.Height * 2
 
         'Anfang der eigentlichen Daten
-        While yPosStart < _maxXpos And _playerList.Count > 0
+        While yPosStart < _maxYpos And _playerList.Count > 0
             actPlayer = _playerList(0)
 
             'Die Position der Spieler wird nur erhöht, wenn die Punkte sich unterscheiden!
@@ -933,16 +932,16 @@ Public Class clPrintHandler
             resultheadline = "Pools"
         End If
 
-        ' _maxXpos is set by generatePageFrame, so the reserve below must be computed after this
+        ' _maxYpos is set by generatePageFrame, so the reserve below must be computed after this
         ' call. The reserve is seven subheader heights above the limit; with a height of 16 that
         ' is 112 units.
         yPosStart = generatePageFrame(resultheadline, "", ev)
         'Ab dieser Position, also (max Pos minus zweimal die Höhe der Subheader minus 5 Zeilen Abstand zwischen Poolende und neuem Pool
         '), wird mit dem Drucken auf einer neuen Seite begonnen
-        yPosAfterSubHeader = _maxXpos - (2 * printFontSubHeader.Height + 5 * printFontSubHeader.Height)
+        yPosAfterSubHeader = _maxYpos - (2 * printFontSubHeader.Height + 5 * printFontSubHeader.Height)
 
         'Anfang der eigentlichen Daten
-        While yPosStart < _maxXpos And _actPoolNumber <= _poolManager.poolCount
+        While yPosStart < _maxYpos And _actPoolNumber <= _poolManager.poolCount
 
             'Muss am Anfang (also neu auf die Liste gemacht) den Poolheader drucken
             If _printPoolHeadline Then
@@ -967,7 +966,7 @@ Public Class clPrintHandler
 
             ' This stops either at the page limit, leaving the rest of the pool in _playerList for
             ' the next page, or when the pool is done.
-            While yPosStart < _maxXpos And _playerList.Count > 0
+            While yPosStart < _maxYpos And _playerList.Count > 0
                 actPlayer = _playerList(0)
 
                 ev.Graphics.DrawString(actPlayer.ToString, printFontNormal, Brushes.Black, xPosStart, yPosStart, New StringFormat())
@@ -988,7 +987,7 @@ Public Class clPrintHandler
                 If yPosStart > yPosAfterSubHeader Then
                     ' Setting y to the limit ends both loops. The new pool then starts on the next
                     ' page, header first, instead of leaving a lone header at the bottom.
-                    yPosStart = _maxXpos
+                    yPosStart = _maxYpos
                 End If
             End If
 
