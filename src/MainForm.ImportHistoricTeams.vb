@@ -290,7 +290,6 @@ Partial Public Class MainForm
     Private Function calcTimeDiff4historicPool(ByVal gamelist As ArrayList) As Integer
         Dim timeDiff As Integer
         Dim g As clGame
-        Dim e As Exception
 
         timeDiff = 0
         For Each g In gamelist
@@ -299,7 +298,7 @@ Partial Public Class MainForm
                 ' game whose players are not clPlayer shows a message and adds nothing.
                 timeDiff = timeDiff + Math.Abs(DirectCast(g.player2, clPlayer).calcArmyYear - _
                                                DirectCast(g.player1, clPlayer).calcArmyYear)
-            Catch e
+            Catch ex As Exception
                 MsgBox("Konvertierungsfehler in MainForm.calcTimeDiff4historicPool")
             End Try
         Next
@@ -522,14 +521,12 @@ Partial Public Class MainForm
 
     Private Sub dgvSpielerOhneTeam_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles dgvSpielerOhneTeam.MouseDown
         Dim ypos, rowHeight, actRow As Integer
-        Dim d As DataObject
 
         actRow = 0
         ypos = dgvSpielerOhneTeam.GetRowDisplayRectangle(actRow, True).Location.Y
         rowHeight = dgvSpielerOhneTeam.GetRowDisplayRectangle(actRow, True).Height
         Dim maxYPos As Integer
         maxYPos = ypos + rowHeight
-        d = New DataObject()
 
         actRow = 0
         ' Finds the first row whose bottom edge lies below the click; a click below the last row
@@ -541,7 +538,6 @@ Partial Public Class MainForm
             maxYPos = ypos + rowHeight
         End While
         If actRow < dgvSpielerOhneTeam.Rows.Count Then
-            d.SetData(dgvSpielerOhneTeam.Rows(actRow).Tag)
             ' The index is kept so DragDrop can remove this row once the player is placed in a
             ' team.
             _draggedPlayerIndex = actRow
@@ -550,15 +546,13 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub dgvTeams_DragDrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles dgvTeams.DragDrop
-        Dim actRow, ypos, rowHeight, maxYPos, xpos As Integer
+        Dim actRow, ypos, rowHeight, maxYPos, gridTop As Integer
         Dim team As clTeam
         Dim posInTeam As Integer
-        Dim playerType As Type
         Dim [dO] As Object
         Dim draggedPlayer As clPlayer
         Dim droppedPlayer As clPlayer
 
-        draggedPlayer = New clPlayer(Nothing)
         droppedPlayer = Nothing
 
         actRow = 0
@@ -566,18 +560,15 @@ Partial Public Class MainForm
         rowHeight = dgvTeams.GetRowDisplayRectangle(actRow, True).Height
         maxYPos = ypos + rowHeight
 
-        ' The temporary clPlayer only provides the type used to read the drag data.
-        playerType = draggedPlayer.GetType
-
-        ' Despite its name, xpos is a vertical offset: the grid's top on the screen. Subtracting
-        ' it from e.Y, which is in screen coordinates, gives the position inside the grid, as
-        ' GetRowDisplayRectangle gives the rows (header included).
-        xpos = dgvTeams.PointToScreen(Point.Empty).Y
+        ' The grid's top on the screen. Subtracting it from e.Y, which is in screen coordinates,
+        ' gives the position inside the grid, as GetRowDisplayRectangle gives the rows (header
+        ' included).
+        gridTop = dgvTeams.PointToScreen(Point.Empty).Y
 
         team = Nothing
         posInTeam = 0
 
-        [dO] = e.Data.GetData(playerType)
+        [dO] = e.Data.GetData(GetType(clPlayer))
 
         If TypeOf [dO] Is clPlayer Then
             draggedPlayer = DirectCast([dO], clPlayer)
@@ -586,7 +577,7 @@ Partial Public Class MainForm
             ' passed, and posInTeam counts slot rows below it. Example: a header at row 4 and a
             ' drop on row 6 give posInTeam 2, which is slot index 1. A drop below the last row
             ' stops there.
-            While maxYPos < e.Y - xpos And actRow < dgvTeams.Rows.Count
+            While maxYPos < e.Y - gridTop And actRow < dgvTeams.Rows.Count
                 ypos = dgvTeams.GetRowDisplayRectangle(actRow, True).Location.Y
                 rowHeight = dgvTeams.GetRowDisplayRectangle(actRow, True).Height
                 maxYPos = ypos + rowHeight

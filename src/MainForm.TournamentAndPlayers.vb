@@ -712,12 +712,11 @@ Partial Public Class MainForm
         ' -----------------------------------------------------------------------------------------------------------------------------------------
 
         ' Variables needed to get the relative location and to find out in which row the armylist was dropped.
-        Dim armylist As New clArmyList(Nothing)
+        Dim armylist As clArmyList
         Dim row As Integer = 0
         Dim actBottom As Integer = dgvSpielerListe.GetRowDisplayRectangle(row, True).Location.Y
         Dim actHeight As Integer = dgvSpielerListe.GetRowDisplayRectangle(row, True).Height
         Dim dataGridBottom As Integer = actBottom + actHeight
-        Dim elmClass As Type = armylist.GetType()
 
         ' These variables are needed to calcutate the relative Location of dgvSpielerList and to keep track of actual Locations and Heights.
         ' --------------------------------------------------------------------------------------------------------------------------------------------------
@@ -727,7 +726,7 @@ Partial Public Class MainForm
         yPos = dgvSpielerListe.PointToScreen(Point.Empty).Y
         ' --------------------------------------------------------------------------------------------------------------------------------------------------
 
-        Dim obj = e.Data.GetData(elmClass)
+        Dim obj = e.Data.GetData(GetType(clArmyList))
 
         If TypeOf obj Is clArmyList Then
 

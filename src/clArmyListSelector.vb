@@ -18,7 +18,6 @@ Public Class clArmyListSelector
         _myMainForm = mF
         _armyListBookContainer = armyListBookContainer
         _translator = translator
-        _tournamentSettings = tournamentSettings
         _loading = False
         showBookEntries()
     End Sub
@@ -129,8 +128,6 @@ Public Class clArmyListSelector
         Y = dgvArmyLists.GetRowDisplayRectangle(rowIndex, True).Location.Y
         H = dgvArmyLists.GetRowDisplayRectangle(rowIndex, True).Height
         intThreshold = Y + H
-        'Create New DataObject
-        Dim dataObj As New DataObject
         'Check for the rowindex
         While intThreshold < e.Y And rowIndex < dgvArmyLists.Rows.Count - 1
             rowIndex = rowIndex + 1
@@ -142,8 +139,6 @@ Public Class clArmyListSelector
 
         'Check for last index
         If rowIndex < dgvArmyLists.Rows.Count Then
-            'Set the DragDropEventArgs
-            dataObj.SetData(dgvArmyLists.Rows(rowIndex).Tag)
             ' The drag carries the clArmyList stored in the row Tag, offered as a copy.
             dgvArmyLists.DoDragDrop(dgvArmyLists.Rows(rowIndex).Tag, DragDropEffects.Copy)
         End If
