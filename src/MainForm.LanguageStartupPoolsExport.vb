@@ -245,8 +245,7 @@ Partial Public Class MainForm
 
             'tab spieler - spielerliste - spalte name
             strTranslation = _translator.getTranslation(userStrings.gridViewPlayerSpalteName)
-            ' Column indices are fixed: name 0, first name 1, army 2, year 3, VChr 4, brigades 6.
-            ' Column 5 is not touched here.
+            ' The epoch column keeps its designer header.
             If strTranslation <> "" Then
                 Me.dgvSpielerListe.Columns(playerListColumn.name).HeaderText = strTranslation
             End If

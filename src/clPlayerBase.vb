@@ -27,8 +27,7 @@ Public MustInherit Class clPlayerBase
     ''' iterating.
     ''' </summary>
     Public Function getGames() As ArrayList
-        Dim spiele As ArrayList = CType(_gameList.Clone, ArrayList)
-        Return spiele
+        Return CType(_gameList.Clone, ArrayList)
     End Function
 
     Public ReadOnly Property gameNumber() As Int32

@@ -37,16 +37,16 @@ Public Class clTeamGame
         Next
         If Not element Is Nothing Then
             Dim xmlNode As XmlNode = element.SelectSingleNode("Runde")
-            If xmlNode IsNot Nothing Then : Me.round = XmlConvert.ToInt32(xmlNode.InnerText) : End If
+            If xmlNode IsNot Nothing Then Me.round = XmlConvert.ToInt32(xmlNode.InnerText)
 
             ' Stored scores are loaded, but the scorePlayer getters recalculate them from the
             ' individual games.
             xmlNode = element.SelectSingleNode("Score-Spieler1")
-            If xmlNode IsNot Nothing Then : Me.scorePlayer1 = XmlConvert.ToDouble(xmlNode.InnerText) : End If
+            If xmlNode IsNot Nothing Then Me.scorePlayer1 = XmlConvert.ToDouble(xmlNode.InnerText)
             xmlNode = element.SelectSingleNode("Score-Spieler2")
-            If xmlNode IsNot Nothing Then : Me.scorePlayer2 = XmlConvert.ToDouble(xmlNode.InnerText) : End If
+            If xmlNode IsNot Nothing Then Me.scorePlayer2 = XmlConvert.ToDouble(xmlNode.InnerText)
             xmlNode = element.SelectSingleNode("ScoreGeaendert")
-            If xmlNode IsNot Nothing Then : Me.scoreChanged = XmlConvert.ToBoolean(xmlNode.InnerText) : End If
+            If xmlNode IsNot Nothing Then Me.scoreChanged = XmlConvert.ToBoolean(xmlNode.InnerText)
 
 
             Dim tmpGame As clGame

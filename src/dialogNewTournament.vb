@@ -1,6 +1,5 @@
 Public Class DialogNewTournament
 
-    Dim _XmlDoc As Xml.XmlDocument
     Dim _tourSettings As clTournamentSettingsContainer
 
     Dim _tournamentName As String
