@@ -103,7 +103,7 @@ Private Sub InitializeComponent()
         Me.SplitContainer9 = New System.Windows.Forms.SplitContainer()
         Me.lblVerfuegbareSpieler = New System.Windows.Forms.Label()
         Me.dgvSpielerOhneTeam = New System.Windows.Forms.DataGridView()
-        Me.DataGridViewTextBoxColumn2 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.SpielerOhneTeam = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.SplitContainer10 = New System.Windows.Forms.SplitContainer()
         Me.lblTeams = New System.Windows.Forms.Label()
         Me.dgvTeams = New System.Windows.Forms.DataGridView()
@@ -121,8 +121,8 @@ Private Sub InitializeComponent()
         Me.dgvShowRound = New System.Windows.Forms.DataGridView()
         Me.player1 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.player2 = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.Column1 = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.Column2 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.BGplayer1 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.BGplayer2 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.APplayer1 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.APplayer2 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.scorePlayer1 = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -156,7 +156,7 @@ Private Sub InitializeComponent()
         Me.btnRemoveFromPool = New System.Windows.Forms.Button()
         Me.btnAddToPool = New System.Windows.Forms.Button()
         Me.dgvSpielerImPool = New System.Windows.Forms.DataGridView()
-        Me.DataGridViewTextBoxColumn1 = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.SpielerImPool = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.SplitContainer7 = New System.Windows.Forms.SplitContainer()
         Me.lblTournamentName = New System.Windows.Forms.Label()
         Me.MenuStrip1.SuspendLayout()
@@ -789,7 +789,7 @@ Private Sub InitializeComponent()
         DataGridViewCellStyle28.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
         Me.dgvSpielerOhneTeam.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle28
         Me.dgvSpielerOhneTeam.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.dgvSpielerOhneTeam.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DataGridViewTextBoxColumn2})
+        Me.dgvSpielerOhneTeam.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.SpielerOhneTeam})
         DataGridViewCellStyle4.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle4.BackColor = System.Drawing.SystemColors.Window
         DataGridViewCellStyle4.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -816,14 +816,14 @@ Private Sub InitializeComponent()
         Me.dgvSpielerOhneTeam.Size = New System.Drawing.Size(450, 462)
         Me.dgvSpielerOhneTeam.TabIndex = 2
         '
-        'DataGridViewTextBoxColumn2
+        'SpielerOhneTeam
         '
-        Me.DataGridViewTextBoxColumn2.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.SpielerOhneTeam.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
         DataGridViewCellStyle10.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        Me.DataGridViewTextBoxColumn2.DefaultCellStyle = DataGridViewCellStyle10
-        Me.DataGridViewTextBoxColumn2.HeaderText = ""
-        Me.DataGridViewTextBoxColumn2.Name = "DataGridViewTextBoxColumn2"
-        Me.DataGridViewTextBoxColumn2.ReadOnly = True
+        Me.SpielerOhneTeam.DefaultCellStyle = DataGridViewCellStyle10
+        Me.SpielerOhneTeam.HeaderText = ""
+        Me.SpielerOhneTeam.Name = "SpielerOhneTeam"
+        Me.SpielerOhneTeam.ReadOnly = True
         '
         'SplitContainer10
         '
@@ -1000,7 +1000,7 @@ Private Sub InitializeComponent()
         DataGridViewCellStyle5.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
         Me.dgvShowRound.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle5
         Me.dgvShowRound.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.dgvShowRound.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.player1, Me.player2, Me.Column1, Me.Column2, Me.APplayer1, Me.APplayer2, Me.scorePlayer1, Me.scorePlayer2, Me.Tisch})
+        Me.dgvShowRound.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.player1, Me.player2, Me.BGplayer1, Me.BGplayer2, Me.APplayer1, Me.APplayer2, Me.scorePlayer1, Me.scorePlayer2, Me.Tisch})
         DataGridViewCellStyle1.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle1.BackColor = System.Drawing.SystemColors.Window
         DataGridViewCellStyle1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1042,17 +1042,17 @@ Private Sub InitializeComponent()
         Me.player2.Name = "player2"
         Me.player2.ReadOnly = True
         '
-        'Column1
+        'BGplayer1
         '
-        Me.Column1.HeaderText = "BG-Zahl Spieler 1"
-        Me.Column1.Name = "Column1"
-        Me.Column1.Visible = False
+        Me.BGplayer1.HeaderText = "BG-Zahl Spieler 1"
+        Me.BGplayer1.Name = "BGplayer1"
+        Me.BGplayer1.Visible = False
         '
-        'Column2
+        'BGplayer2
         '
-        Me.Column2.HeaderText = "BG-Zahl Spieler 2"
-        Me.Column2.Name = "Column2"
-        Me.Column2.Visible = False
+        Me.BGplayer2.HeaderText = "BG-Zahl Spieler 2"
+        Me.BGplayer2.Name = "BGplayer2"
+        Me.BGplayer2.Visible = False
         '
         'APplayer1
         '
@@ -1476,7 +1476,7 @@ Private Sub InitializeComponent()
         DataGridViewCellStyle15.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
         Me.dgvSpielerImPool.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle15
         Me.dgvSpielerImPool.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.dgvSpielerImPool.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DataGridViewTextBoxColumn1})
+        Me.dgvSpielerImPool.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.SpielerImPool})
         DataGridViewCellStyle17.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle17.BackColor = System.Drawing.SystemColors.Window
         DataGridViewCellStyle17.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1500,14 +1500,14 @@ Private Sub InitializeComponent()
         Me.dgvSpielerImPool.Size = New System.Drawing.Size(398, 477)
         Me.dgvSpielerImPool.TabIndex = 2
         '
-        'DataGridViewTextBoxColumn1
+        'SpielerImPool
         '
-        Me.DataGridViewTextBoxColumn1.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.SpielerImPool.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
         DataGridViewCellStyle38.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        Me.DataGridViewTextBoxColumn1.DefaultCellStyle = DataGridViewCellStyle38
-        Me.DataGridViewTextBoxColumn1.HeaderText = "Spieler"
-        Me.DataGridViewTextBoxColumn1.Name = "DataGridViewTextBoxColumn1"
-        Me.DataGridViewTextBoxColumn1.ReadOnly = True
+        Me.SpielerImPool.DefaultCellStyle = DataGridViewCellStyle38
+        Me.SpielerImPool.HeaderText = "Spieler"
+        Me.SpielerImPool.Name = "SpielerImPool"
+        Me.SpielerImPool.ReadOnly = True
         '
         'SplitContainer7
         '

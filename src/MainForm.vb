@@ -77,7 +77,7 @@ Partial Public Class MainForm
         MyBase.Dispose(disposing)
     End Sub
 
-    Friend WithEvents DataGridViewTextBoxColumn1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents SpielerImPool As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents SpielerdatenImportierenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RundeFüllenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents FuellenZufaelligToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -103,8 +103,8 @@ Partial Public Class MainForm
     Friend WithEvents lblTournamentName As System.Windows.Forms.Label
     Friend WithEvents player1 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents player2 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents Column1 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents Column2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents BGplayer1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents BGplayer2 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents APplayer1 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents APplayer2 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents scorePlayer1 As System.Windows.Forms.DataGridViewTextBoxColumn
@@ -135,6 +135,6 @@ Partial Public Class MainForm
     Friend WithEvents cBxSelectPeriod As System.Windows.Forms.ComboBox
     Friend WithEvents dgvColumnPeriodNumber As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents dgvColumnPeriodName As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents DataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents SpielerOhneTeam As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents TeamName As System.Windows.Forms.DataGridViewTextBoxColumn
 End Class
