@@ -83,7 +83,6 @@ Partial Public Class MainForm
         Dim curMousePointer As Cursor
         Dim value As Object
         Dim selected As Integer
-        Dim player As clPlayerBase
         Dim success As Boolean
         Dim gameList As ArrayList
 
@@ -95,7 +94,6 @@ Partial Public Class MainForm
 
         Dim message As String = ""
         aktGame = Nothing
-        player = Nothing
         curMousePointer = Cursor.Current
         Cursor.Current = Cursors.WaitCursor
 
@@ -191,7 +189,6 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub deleteRound(ByVal round As Integer)
         'deletes round with all games
-        Dim gameList As New ArrayList
         Dim aktGame As clGameBase
         Dim curMousePointer As Cursor
         Dim message As String

@@ -9,7 +9,6 @@ Partial Public Class MainForm
 #Region "Turnier"
     Private Sub newTournament()
         Dim dlg As New DialogNewTournament(_translator, New clTournamentSettingsContainer(Me))
-        Dim quit As Boolean = True
         dlg.ShowDialog()
 
         If dlg.DialogResult = Windows.Forms.DialogResult.OK Then
@@ -73,7 +72,6 @@ Partial Public Class MainForm
         Dim player As clPlayer
         Dim playerList As ArrayList
         Dim xmlwriter As XmlTextWriter
-        Dim xmlsettings As New System.Xml.XmlWriterSettings()
         Dim team As clTeam
         Dim teamList As ArrayList
 

@@ -213,7 +213,6 @@ Partial Public Class MainForm
         'Zeigt die Paarungen für eine Runde in der Girdview an
         Dim roundAct As clRoundGameContainer
         Dim game As clGameBase
-        Dim translation As String = ""
         dgvShowRound.SuspendLayout()
         _loading = True
         dgvShowRound.Rows.Clear()

@@ -8,7 +8,6 @@ Imports System.Drawing.Printing
 Public Class clPrintHandler
 
     Private printDG As PrintDialog = Nothing
-    Private printDoc As PrintDocument = Nothing
 
     Private printFontHeader As New Font("Arial", 16, FontStyle.Bold)
     Private printFontSubHeader As New Font("Arial", 10, FontStyle.Bold)
@@ -33,7 +32,6 @@ Public Class clPrintHandler
     Private _positionNumberSize As Integer
     Private _poolManager As clPoolManager
     Private _actPoolNumber As Integer = 0
-    Private _actPlayerNumber As Integer = 0
     Private _printPoolHeadline As Boolean = False
     Private _resultheadline As String = ""
     Private _teamList As Boolean = False
@@ -148,7 +146,7 @@ Public Class clPrintHandler
     'Methode zur Erstellung eines Seitengerüst
     'Als Rückgabe wird nochmal die Position für die nächste Druckzeile zurückgegeben
     Private Function generatePageFrame(ByVal pageHeader As String, ByVal pageSubHeader As String, ByVal ev As Printing.PrintPageEventArgs) As Integer
-        Dim xPosStart, xPosEnd, yPosStart, yPosEnd, yPosTop, StringWidth, xPosPageNumber As Integer
+        Dim xPosStart, xPosEnd, yPosStart, yPosEnd, StringWidth, xPosPageNumber As Integer
 
         'Außenrahmen der Druckumsetzung bestimmen, ab dem Außenrand des Druckers
         'PageBounds stellen immer die komplette Seite dar
@@ -157,7 +155,6 @@ Public Class clPrintHandler
         xPosStart = ev.MarginBounds.Left
 
         xPosEnd = ev.MarginBounds.Right
-        yPosTop = ev.MarginBounds.Top
         yPosEnd = ev.MarginBounds.Bottom
 
         ' libgdiplus under Mono prints text in points but shapes in hundredths of an inch. In
@@ -208,7 +205,7 @@ Public Class clPrintHandler
 
     'Spielerliste endgültig drucken
     Private Sub doPrintPlayerList(ByVal sender As Object, ByVal ev As Printing.PrintPageEventArgs)
-        Dim xPosStart, xPosEnd, yPosStart, yPosEnd, yPosTop, xPosArmy As Integer 'Variablen mit dieser Position stellen den Anfang
+        Dim xPosStart, xPosEnd, yPosStart, xPosArmy As Integer 'Variablen mit dieser Position stellen den Anfang
         Dim resultheadline As String
         Dim actPlayer As clPlayer
 
@@ -219,8 +216,6 @@ Public Class clPrintHandler
         xPosStart = ev.MarginBounds.Left
 
         xPosEnd = ev.MarginBounds.Right
-        yPosTop = ev.MarginBounds.Top
-        yPosEnd = ev.MarginBounds.Bottom
 
         xPosArmy = (xPosStart + xPosEnd) \ 2
 
@@ -264,7 +259,7 @@ Public Class clPrintHandler
 
     'Teamliste endgültig drucken
     Private Sub doPrintTeamList(ByVal sender As Object, ByVal ev As Printing.PrintPageEventArgs)
-        Dim xPosStart, xPosEnd, yPosStart, yPosEnd, yPosTop, xPosArmy As Integer 'Variablen mit dieser Position stellen den Anfang
+        Dim xPosStart, xPosEnd, yPosStart, xPosArmy As Integer 'Variablen mit dieser Position stellen den Anfang
         Dim resultheadline As String
         Dim actPlayer As clPlayer
         Dim actTeam As clTeam
@@ -276,8 +271,6 @@ Public Class clPrintHandler
         xPosStart = ev.MarginBounds.Left
 
         xPosEnd = ev.MarginBounds.Right
-        yPosTop = ev.MarginBounds.Top
-        yPosEnd = ev.MarginBounds.Bottom
 
         xPosArmy = (xPosStart + xPosEnd) \ 2
 
@@ -370,7 +363,7 @@ Public Class clPrintHandler
 
     'Ergebnisliste endgültig drucken
     Private Sub doPrintGameResults(ByVal sender As Object, ByVal ev As Printing.PrintPageEventArgs)
-        Dim xPosStart, xPosEnd, yPosStart, yPosEnd, yPosTop, xPosPlayer, width, StringWidth As Integer
+        Dim xPosStart, xPosEnd, yPosStart, xPosPlayer, width, StringWidth As Integer
         Dim xPosPlayer2, xPosScore1, xPosScore2, xPosPoints1 As Integer
         Dim widthSum As Integer
         Dim resultheadline As String = ""
@@ -388,8 +381,6 @@ Public Class clPrintHandler
         xPosStart = ev.MarginBounds.Left
 
         xPosEnd = ev.MarginBounds.Right
-        yPosTop = ev.MarginBounds.Top
-        yPosEnd = ev.MarginBounds.Bottom
 
         'Drucktabelle bekommt drei Spalten: Name der Spielers, Attrition, Gesamtpunkte
         'Da es An und Aus geht, muss das Ganze doppelt ausgegeben werden
@@ -553,7 +544,7 @@ Public Class clPrintHandler
 
     'Paarungsliste endgültig drucken
     Private Sub doPrintPairings(ByVal sender As Object, ByVal ev As Printing.PrintPageEventArgs)
-        Dim xPosStart, xPosEnd, yPosStart, yPosEnd, yPosTop As Integer
+        Dim xPosStart, xPosEnd, yPosStart As Integer
         Dim width, xPosPlayer, xPosPlayer2, xPosTable, xPosTableNumber As Integer
         Dim resultheadline As String = ""
         Dim playerString As String = ""
@@ -570,8 +561,6 @@ Public Class clPrintHandler
         xPosStart = ev.MarginBounds.Left
 
         xPosEnd = ev.MarginBounds.Right
-        yPosTop = ev.MarginBounds.Top
-        yPosEnd = ev.MarginBounds.Bottom
 
         'Drucktabelle bekommt drei Spalten: Tisch, Name des einen Spielers, Name des zweiten Spielers
         'Die Tischspalte steht rechts, die Breite der beiden anderen Spalten wird dynamisch bestimmt
@@ -761,7 +750,7 @@ Public Class clPrintHandler
     ''' round, headline and team flag.
     ''' </summary>
     Public Sub doPrintTable(ByVal sender As Object, ByVal ev As Printing.PrintPageEventArgs)
-        Dim xPosStart, xPosEnd, yPosStart, yPosEnd, yPosTop, xPosPlayer, xPosScore, StringWidth As Integer
+        Dim xPosStart, xPosEnd, yPosStart, xPosPlayer, StringWidth As Integer
         Dim MaxNumber As Integer 'größte Zahl um die Größe des Platzes auszurechnen, ist immer der erste Spieler auf der Liste
         Dim TableString As String = ""
         Dim PlayerString As String = ""
@@ -775,12 +764,9 @@ Public Class clPrintHandler
         xPosStart = ev.MarginBounds.Left
 
         xPosEnd = ev.MarginBounds.Right
-        yPosTop = ev.MarginBounds.Top
-        yPosEnd = ev.MarginBounds.Bottom
 
         'Größe der drei Spalten: Tischnummer, Name eines Spielers 100 Punkte für beide
         xPosPlayer = xPosStart + 100
-        xPosScore = xPosEnd - 100
 
         If Not _translator Is Nothing Then
             TableString = _translator.getTranslation(userStrings.printerTabellePosition)
@@ -907,7 +893,7 @@ Public Class clPrintHandler
 
     'Pools endgültig drucken
     Public Sub doPrintPools(ByVal sender As Object, ByVal ev As Printing.PrintPageEventArgs)
-        Dim xPosStart, yPosStart, xPosEnd, yPosEnd, yPosTop, yPosAfterSubHeader As Integer
+        Dim xPosStart, yPosStart, yPosAfterSubHeader As Integer
         Dim resultheadline As String = ""
         Dim actPlayer As clPlayerBase
         Dim poolHeader As String = ""
@@ -919,9 +905,6 @@ Public Class clPrintHandler
         yPosStart = ev.MarginBounds.Top
         xPosStart = ev.MarginBounds.Left
 
-        xPosEnd = ev.MarginBounds.Right
-        yPosTop = ev.MarginBounds.Top
-        yPosEnd = ev.MarginBounds.Bottom
         yPosAfterSubHeader = 0
 
         'Titel der Seite

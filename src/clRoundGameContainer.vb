@@ -165,7 +165,6 @@ Public Class clRoundGameContainer
 
     Dim _gameList As ArrayList       ' Gamelist for whole round. Type class clGame
     Dim _number As Integer           ' Nummer der Runde
-    Dim _maxTableNumber As Integer = 0
     Dim _name As String = ""
     Dim _translator As clTranslator
 
