@@ -50,9 +50,9 @@ Partial Public Class MainForm
                         Try
                             ' Fields that do not parse fall back to 0, and the line is still
                             ' imported.
-                            p.calcArmyYear = CInt(attributes(3))
+                            p.signedArmyYear = CInt(attributes(3))
                         Catch ex As Exception
-                            p.calcArmyYear = 0
+                            p.signedArmyYear = 0
                         End Try
                     End If
                     ' The bg number is only read when the tournament fixes bg numbers; otherwise
@@ -184,10 +184,10 @@ Partial Public Class MainForm
                 legal = False
             Else
                 Dim g As clGameBase
-                ' The player with the earlier calcArmyYear becomes player1; on equal years p2 goes
+                ' The player with the earlier signedArmyYear becomes player1; on equal years p2 goes
                 ' first. Games are appended on the way back out of the recursion, so the last pair
                 ' found comes first in gamelist.
-                If p1.calcArmyYear < p2.calcArmyYear Then
+                If p1.signedArmyYear < p2.signedArmyYear Then
                     g = creategame(p1, p2, 0)
                 Else
                     g = creategame(p2, p1, 0)
@@ -296,8 +296,8 @@ Partial Public Class MainForm
             Try
                 ' Example: games of 1200 against 1250 and 800 against 790 give 50 + 10 = 60. A
                 ' game whose players are not clPlayer shows a message and adds nothing.
-                timeDiff = timeDiff + Math.Abs(DirectCast(g.player2, clPlayer).calcArmyYear - _
-                                               DirectCast(g.player1, clPlayer).calcArmyYear)
+                timeDiff = timeDiff + Math.Abs(DirectCast(g.player2, clPlayer).signedArmyYear - _
+                                               DirectCast(g.player1, clPlayer).signedArmyYear)
             Catch ex As Exception
                 MsgBox("Konvertierungsfehler in MainForm.calcTimeDiff4historicPool")
             End Try

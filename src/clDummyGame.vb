@@ -7,7 +7,7 @@ Imports System.Xml
 Public Class clDummyGame
     Inherits clGame
 
-    Private _round As clRoundGameContainer
+    Private _roundGameContainer As clRoundGameContainer
     Private _scorePlayer1Changed As Boolean = False
 
     Public Sub New(ByVal player1 As clPlayer, ByVal player2 As clDummyPlayer, ByVal settings As clTournamentSettingsContainer)
@@ -59,10 +59,10 @@ Public Class clDummyGame
 
     Public Property roundGameContainer As clRoundGameContainer
         Get
-            Return _round
+            Return _roundGameContainer
         End Get
         Set(value As clRoundGameContainer)
-            _round = value
+            _roundGameContainer = value
         End Set
     End Property
 
@@ -77,8 +77,8 @@ Public Class clDummyGame
             If settings.dummyGameScoring = tournamentFunction.dummyGameScoring.zero Then MyBase.scorePlayer1 = 0
             If settings.dummyGameScoring = tournamentFunction.dummyGameScoring.ten Then MyBase.scorePlayer1 = 10
             If settings.dummyGameScoring = tournamentFunction.dummyGameScoring.average Then
-                If _round IsNot Nothing Then
-                    MyBase.scorePlayer1 = _round.averageScore
+                If _roundGameContainer IsNot Nothing Then
+                    MyBase.scorePlayer1 = _roundGameContainer.averageScore
                 Else
                     MyBase.scorePlayer1 = 10
                 End If

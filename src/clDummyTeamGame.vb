@@ -6,7 +6,7 @@ Imports System.Xml
 Public Class clDummyTeamGame
     Inherits clTeamGame
 
-    Private _round As clRoundGameContainer
+    Private _roundGameContainer As clRoundGameContainer
     Private _scorePlayer1Changed As Boolean = False
 
     Public Sub New(ByVal player1 As clTeam, ByVal player2 As clDummyTeam, ByVal settings As clTournamentSettingsContainer)
@@ -54,10 +54,10 @@ Public Class clDummyTeamGame
 
     Public Property roundGameContainer As clRoundGameContainer
         Get
-            Return _round
+            Return _roundGameContainer
         End Get
         Set(value As clRoundGameContainer)
-            _round = value
+            _roundGameContainer = value
         End Set
     End Property
 
@@ -69,8 +69,8 @@ Public Class clDummyTeamGame
             ' of 10 is not scaled.
             If settings.dummyGameScoring = tournamentFunction.dummyGameScoring.ten Then MyBase.scorePlayer1 = 10 * settings.teamSize
             If settings.dummyGameScoring = tournamentFunction.dummyGameScoring.average Then
-                If _round IsNot Nothing Then
-                    MyBase.scorePlayer1 = _round.averageScore
+                If _roundGameContainer IsNot Nothing Then
+                    MyBase.scorePlayer1 = _roundGameContainer.averageScore
                 Else
                     MyBase.scorePlayer1 = 10
                 End If

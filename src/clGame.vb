@@ -289,10 +289,10 @@ Public Class clGame
                             p11 = CType(compGame.player1, clPlayer)
                             p22 = CType(compGame.player2, clPlayer)
 
-                            If Math.Min(p1.calcArmyYear, p2.calcArmyYear) < Math.Min(p11.calcArmyYear, p22.calcArmyYear) Then
+                            If Math.Min(p1.signedArmyYear, p2.signedArmyYear) < Math.Min(p11.signedArmyYear, p22.signedArmyYear) Then
                                 k = -1
                             End If
-                            If Math.Min(p1.calcArmyYear, p2.calcArmyYear) > Math.Min(p11.calcArmyYear, p22.calcArmyYear) Then
+                            If Math.Min(p1.signedArmyYear, p2.signedArmyYear) > Math.Min(p11.signedArmyYear, p22.signedArmyYear) Then
                                 k = 1
                             End If
                         Catch ex As Exception

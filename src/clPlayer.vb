@@ -144,7 +144,7 @@ Public Class clPlayer
     ''' Signed year as stored and saved: negative means BC, e.g. -300 for 300 BC. Sorting uses this
     ''' signed value, so BC armies come first.
     ''' </summary>
-    Public Property calcArmyYear() As Integer
+    Public Property signedArmyYear() As Integer
         Get
             Return _armyYear
         End Get
@@ -320,7 +320,7 @@ Public Class clPlayer
             .WriteValue(armyListNumber)
             .WriteEndElement()
             .WriteStartElement("Armeejahr")
-            .WriteValue(calcArmyYear)
+            .WriteValue(signedArmyYear)
             .WriteEndElement()
             .WriteStartElement("Buchnummer")
             .WriteValue(bookNumber)

@@ -106,9 +106,9 @@ Public Class clPlayerComparerHistory
                 k = 1
             ElseIf p1.histBookNumber < p2.histBookNumber Then
                 k = -1
-            ElseIf p1.calcArmyYear > p2.calcArmyYear Then
+            ElseIf p1.signedArmyYear > p2.signedArmyYear Then
                 k = 1
-            ElseIf p1.calcArmyYear < p2.calcArmyYear Then
+            ElseIf p1.signedArmyYear < p2.signedArmyYear Then
                 k = -1
             End If
         Catch ex As Exception
@@ -127,9 +127,9 @@ Public Class clPlayerComparerHistory
             p1 = CType(x, clPlayer)
             p2 = CType(y, clPlayer)
 
-            If p1.calcArmyYear > p2.calcArmyYear Then
+            If p1.signedArmyYear > p2.signedArmyYear Then
                 k = 1
-            ElseIf p1.calcArmyYear < p2.calcArmyYear Then
+            ElseIf p1.signedArmyYear < p2.signedArmyYear Then
                 k = -1
             End If
         Catch ex As Exception
