@@ -509,9 +509,9 @@ Partial Public Class MainForm
 
         ' Only 0 (normal) and 2 (maximized) are written. A minimized window is stored as 0,
         ' although MainForm_Load also reads 1 as minimized.
-        formState = 0
+        formState = FormWindowState.Normal
         If Me.WindowState = FormWindowState.Maximized Then
-            formState = 2
+            formState = FormWindowState.Maximized
         End If
 
         ' These settings are saved even when closing was cancelled above. Size and location are
@@ -565,15 +565,15 @@ Partial Public Class MainForm
         _appSettings = New Turnierverwaltung_OBREREX.clAppSettingContainer(_path)
 
         '=== set window size and position  ====================================
-        If _appSettings.windowState = 0 Then
+        If _appSettings.windowState = FormWindowState.Normal Then
             ' Size and location are restored only for a normal window.
             Me.WindowState = FormWindowState.Normal
             Me.Width = _appSettings.windowWidth
             Me.Height = _appSettings.windowHeight
             Me.Location = _appSettings.windowLocation
-        ElseIf _appSettings.windowState = 1 Then
+        ElseIf _appSettings.windowState = FormWindowState.Minimized Then
             Me.WindowState = FormWindowState.Minimized
-        ElseIf _appSettings.windowState = 2 Then
+        ElseIf _appSettings.windowState = FormWindowState.Maximized Then
             Me.WindowState = FormWindowState.Maximized
         End If
 
