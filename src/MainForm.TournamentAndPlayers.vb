@@ -309,8 +309,8 @@ Partial Public Class MainForm
             elem = elemList.Item(0)
             elem = elem.Attributes("Version")
             If elem IsNot Nothing Then version = XmlConvert.ToInt32(elem.Value)
-            ' A file without a Version attribute counts as version 0. Anything below docVersion is
-            ' rewritten in memory before parsing, and the file on disk is left unchanged.
+            ' A file without a Version attribute counts as version 0. Anything below docVersion
+            ' is rewritten in memory before parsing, and the file on disk is left unchanged.
             If version < docVersion Then
                 convertDocVersion(xmldoc, version)
             End If
